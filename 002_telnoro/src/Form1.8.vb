@@ -43,7 +43,7 @@ Partial Public Class Form1
         Dim dokInstrukcja As String = Path.Combine(dir_main, "Instrukcja do Dystrybutor GT.pdf")
         ' A missing manual is skipped without a message.
         If File.Exists(dokInstrukcja) Then
-            Diagnostics.Process.Start(dokInstrukcja)
+            Process.Start(dokInstrukcja)
         End If
     End Sub
 

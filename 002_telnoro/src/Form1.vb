@@ -128,6 +128,12 @@ Partial Public Class Form1
     Public Shared tx_kod As String
     Public Shared tx_nip As String
     Public Shared wn_towar As String
+    ''' <summary>Pairs of the distributor's code and the chosen Subiekt symbol kept for this import by the older matching screens.</summary>
+    Public Shared twkodyimp As DataTable = New DataTable
+    ''' <summary>What load_initial_data reloads before a distributor's web import: 3 is the goods.</summary>
+    Public Enum Dostawca As Byte
+        TORSALIN = 3
+    End Enum
 
     Public Shared listatw_row As Int32
     Public Shared listatw_filtr As Boolean
@@ -224,6 +230,8 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub ustaw_bazy()
 
+        twkodyimp.Columns.Add("ZEWN_KOD", Type.GetType("System.String"))
+        twkodyimp.Columns.Add("SUB_KOD", Type.GetType("System.String"))
         DtImport.Columns.Add("NR_FA", Type.GetType("System.String"))
         DtImport.Columns.Add("DT_FA", Type.GetType("System.DateTime"))
         DtImport.Columns.Add("TWKOD", Type.GetType("System.String"))

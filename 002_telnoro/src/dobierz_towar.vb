@@ -7,7 +7,7 @@ Public Class dobierz_towar
     Dim nrow As DataRow
     Dim twct_fake As New DataTable
     If Form1.WyborTowarowWlasne Then
-      twsymbol = Form1.nowy_towar(False, zw_nazwa.Text.Trim(), zw_cena.Text.Trim(), tw_gw_init.Text.Trim(), zw_symbol.Text.Trim, -1, CheckState.Indeterminate)
+      twsymbol = Form1.DodajNowyTowar(False, zw_nazwa.Text.Trim(), zw_cena.Text.Trim(), tw_gw_init.Text.Trim(), zw_symbol.Text.Trim, -1, CheckState.Indeterminate)
     Else
       Try
         Dim nowit As InsERT.Towar
@@ -116,7 +116,7 @@ Public Class dobierz_towar
     ' Any state other than Unchecked skips the permanent link. The link is then kept only in
     ' twkodyimp for this import.
     If sb_temp.CheckState = CheckState.Unchecked Then
-      If Not Form1.dodaj_powiazanie_kodow_zewn(zw_symbol.Text.Trim(), sb_symbol.Text.Trim(), zw_nazwa.Text.Trim()) Then
+      If Not Form1.dodaj_powiazanie_kodow_zewn(zw_symbol.Text.Trim(), sb_symbol.Text.Trim(), zw_nazwa.Text.Trim(), "") Then
         Return False
       End If
     End If
@@ -181,7 +181,7 @@ Public Class dobierz_towar
       ' This works only on a symbol whose fields are already filled. Return skips the checks for
       ' the other keys.
       If c_nazwa = sb_nazwa.Text AndAlso c_symbol = sb_symbol.Text AndAlso c_cena.Trim.Replace(" ", "") = sb_cena.Text Then
-        lista_tw.SferaWykonajTwSymbol(0, c_symbol)
+        fm_ListaTw.SferaWykonajTwSymbol(0, c_symbol)
         MeTopMost(Me)
         Return
       End If
@@ -189,7 +189,7 @@ Public Class dobierz_towar
 
     If e.KeyData = Keys.F4 Then
       If c_nazwa = sb_nazwa.Text AndAlso c_symbol = sb_symbol.Text AndAlso c_cena.Trim.Replace(" ", "") = sb_cena.Text Then
-        lista_tw.SferaWykonajTwSymbol(1, c_symbol)
+        fm_ListaTw.SferaWykonajTwSymbol(1, c_symbol)
         MeTopMost(Me)
         Return
       End If
@@ -197,7 +197,7 @@ Public Class dobierz_towar
 
     If e.KeyData = (Keys.Control Or Keys.I) Then
       If c_nazwa = sb_nazwa.Text AndAlso c_symbol = sb_symbol.Text AndAlso c_cena.Trim.Replace(" ", "") = sb_cena.Text Then
-        lista_tw.SferaWykonajTwSymbol(2, c_symbol)
+        fm_ListaTw.SferaWykonajTwSymbol(2, c_symbol)
         MeTopMost(Me)
         Return
       End If
@@ -207,7 +207,7 @@ Public Class dobierz_towar
 
       If Form1.WyborTowarowWlasne Then
         If Form1.wybierz_towar_f2(True, zw_nazwa.Text.Trim, zw_symbol.Text.Trim, zw_cena.Text.Trim, tw_gw_init.Text.Trim).Trim.Length > 0 Then
-          id = lista_tw.iRow
+          id = fm_ListaTw.iRow
           drv = Form1.bd.Current
           sb_symbol.Text = drv("tw_symbol")
           sb_nazwa.Text = drv("tw_nazwa")

@@ -7,7 +7,7 @@ Public Class dobierz_towar_instynkt
     Private Sub new_towar_Click(sender As Object, e As EventArgs) Handles new_towar.Click
         Dim new_symbol As String = ""
         If WyborTowarowWlasne Then
-            new_symbol = Form1.nowy_towar(False, zw_nazwa.Text.Trim, zw_cena.Text.Trim, tw_gw_init.Text.Trim, zw_symbol.Text.Trim, sb_jpk_gtu.SelectedIndex, sb_mpp.CheckState)
+            new_symbol = Form1.DodajNowyTowar(False, zw_nazwa.Text.Trim, zw_cena.Text.Trim, tw_gw_init.Text.Trim, zw_symbol.Text.Trim, sb_jpk_gtu.SelectedIndex, sb_mpp.CheckState)
         Else
             Try
                 Dim nt As InsERT.Towar = oSGT.TowaryManager.DodajTowar
@@ -137,7 +137,7 @@ Public Class dobierz_towar_instynkt
         ' Unchecked means the link is saved permanently. If that save fails, nothing is added to
         ' this import's list.
         If sb_temp.CheckState = CheckState.Unchecked Then
-            If Not Form1.dodaj_powiazanie_kodow_zewn(zw_symbol.Text.Trim, sb_symbol.Text.Trim, zw_nazwa.Text.Trim) Then
+            If Not Form1.dodaj_powiazanie_kodow_zewn(zw_symbol.Text.Trim, sb_symbol.Text.Trim, zw_nazwa.Text.Trim, "") Then
                 Return False
             End If
         End If
@@ -221,7 +221,7 @@ Public Class dobierz_towar_instynkt
         If e.KeyData = Keys.F3 Then
             If st_nazwa = sb_nazwa.Text And st_symbol = sb_symbol.Text And
                st_cena.Trim.Replace(" ", "") = sb_cena.Text Then
-                lista_tw.SferaWykonajTwSymbol(0, st_symbol)
+                fm_ListaTw.SferaWykonajTwSymbol(0, st_symbol)
                 MeTopMost(Me)
                 Exit Sub
             End If
@@ -229,7 +229,7 @@ Public Class dobierz_towar_instynkt
         If e.KeyData = Keys.F4 Then
             If st_nazwa = sb_nazwa.Text And st_symbol = sb_symbol.Text And
                st_cena.Trim.Replace(" ", "") = sb_cena.Text Then
-                lista_tw.SferaWykonajTwSymbol(1, st_symbol)
+                fm_ListaTw.SferaWykonajTwSymbol(1, st_symbol)
                 MeTopMost(Me)
                 wpisz_dane_towaru(st_symbol)
                 Exit Sub
@@ -238,7 +238,7 @@ Public Class dobierz_towar_instynkt
         If e.KeyData = Keys.I AndAlso e.Control Then
             If st_nazwa = sb_nazwa.Text And st_symbol = sb_symbol.Text And
                st_cena.Trim.Replace(" ", "") = sb_cena.Text Then
-                lista_tw.SferaWykonajTwSymbol(2, st_symbol)
+                fm_ListaTw.SferaWykonajTwSymbol(2, st_symbol)
                 MeTopMost(Me)
                 Exit Sub
             End If
@@ -247,7 +247,7 @@ Public Class dobierz_towar_instynkt
             If WyborTowarowWlasne Then
                 If Form1.wybierz_towar_f2(True, zw_nazwa.Text.Trim, zw_symbol.Text.Trim, zw_cena.Text.Trim,
                                     tw_gw_init.Text.Trim).Trim.Length > 0 Then
-                    Dim ix As Integer = lista_tw.iRow
+                    Dim ix As Integer = fm_ListaTw.iRow
                     ' After an F2 pick the fields are filled from the current row of bd.
                     Dim dtrowinshowview As DataRowView = bd.Current
                     sb_symbol.Text = dtrowinshowview("tw_symbol")

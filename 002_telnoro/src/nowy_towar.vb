@@ -41,7 +41,7 @@ Public Class nowy_towar
             ' Form1.bd.Current. A DBNull split-payment flag becomes unchecked and a DBNull GTU
             ' group becomes index 0.
             If Form1.wybierz_towar_f2(False, tx_nazwaz.Text.Trim, "", "", tx_gw_init.Text.Trim).Trim.Length > 0 Then
-                Dim x = lista_tw.iRow
+                Dim x = fm_ListaTw.iRow
                 Row = Form1.bd.Current
                 tx_symbol.Text = Row.Item("tw_symbol")
                 tx_nazwa.Text = Row.Item("tw_nazwa")
