@@ -9,6 +9,7 @@ dotnet build TelnoRo.sln -nologo -v q || { echo "0 passed, 1 failed"; exit 1; }
 started=()
 for s in SqlServer WebServices; do
   if [ -x stubs/$s/start.sh ] || [ -f stubs/$s/start.sh ]; then
+    bash stubs/$s/stop.sh >/dev/null 2>&1
     [ "$s" = SqlServer ] && rm -rf stubs/SqlServer/data
     bash stubs/$s/start.sh && started+=("$s")
   fi
@@ -18,7 +19,7 @@ trap stop_all EXIT
 
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 out=$(mktemp)
-xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests/bin/Debug/Tests.dll -parallel none -noshadow "$@" 2>&1 | tee "$out"
+xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests/bin/Debug/Tests.dll -parallel none -noshadow -noappdomain "$@" 2>&1 | tee "$out"
 line=$(grep -E "Tests? +Total:" "$out" | tail -1)
 total=$(echo "$line" | sed -E 's/.*Total: *([0-9]+).*/\1/')
 failed=$(echo "$line" | sed -E 's/.*Failed: *([0-9]+).*/\1/')

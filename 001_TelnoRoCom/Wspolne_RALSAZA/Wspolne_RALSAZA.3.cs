@@ -33,7 +33,7 @@ namespace TelnoRoCom
         }
 
         /// <summary>
-        /// Kolejność części daty w tekście; BrakWyboru rozpoznaje ją po długości pierwszej części.
+        /// Kolejność części daty zapisanej 8 cyframi bez separatorów (Str2Date).
         /// </summary>
         public enum Str2DateEnum
         {
@@ -98,28 +98,34 @@ namespace TelnoRoCom
         }
 
         /// <summary>
-        /// Data z tekstu (rozdzielone części lub 8 cyfr, czas pomijany); gdy się nie da - DateTime.MinValue.
+        /// Data z tekstu: części rozdzielone (kolejność wg miejsca 4-cyfrowego roku, czas pomijany) albo
+        /// 8 cyfr w kolejności kolejnosc (BrakWyboru = rrrrmmdd); gdy się nie da - DateTime.MinValue.
         /// </summary>
         public static DateTime Str2Date(string s, Str2DateEnum kolejnosc)
         {
             MatchCollection m = Regex.Matches(s ?? "", @"\d+");
-            string[] cz;
-            if (m.Count >= 3 && (m[0].Length == 4 || m[2].Length == 4))
-                cz = new string[] { m[0].Value, m[1].Value, m[2].Value };
+            string r, mc, d;
+            if (m.Count >= 3 && m[0].Length == 4)
+            {
+                r = m[0].Value; mc = m[1].Value; d = m[2].Value;
+            }
+            else if (m.Count >= 3 && m[2].Length == 4)
+            {
+                d = m[0].Value; mc = m[1].Value; r = m[2].Value;
+            }
+            else if (m.Count >= 1 && m[0].Length == 8 && kolejnosc == Str2DateEnum.ddmmyyyy)
+            {
+                d = m[0].Value.Substring(0, 2); mc = m[0].Value.Substring(2, 2); r = m[0].Value.Substring(4);
+            }
             else if (m.Count >= 1 && m[0].Length == 8)
-                cz = kolejnosc == Str2DateEnum.ddmmyyyy
-                    ? new string[] { m[0].Value.Substring(0, 2), m[0].Value.Substring(2, 2), m[0].Value.Substring(4) }
-                    : new string[] { m[0].Value.Substring(0, 4), m[0].Value.Substring(4, 2), m[0].Value.Substring(6) };
+            {
+                r = m[0].Value.Substring(0, 4); mc = m[0].Value.Substring(4, 2); d = m[0].Value.Substring(6);
+            }
             else
                 return DateTime.MinValue;
-
-            if (kolejnosc == Str2DateEnum.BrakWyboru)
-                kolejnosc = cz[0].Length == 4 ? Str2DateEnum.yyyymmdd : Str2DateEnum.ddmmyyyy;
             try
             {
-                if (kolejnosc == Str2DateEnum.yyyymmdd)
-                    return new DateTime(int.Parse(cz[0]), int.Parse(cz[1]), int.Parse(cz[2]));
-                return new DateTime(int.Parse(cz[2]), int.Parse(cz[1]), int.Parse(cz[0]));
+                return new DateTime(int.Parse(r), int.Parse(mc), int.Parse(d));
             }
             catch (Exception ex)
             {

@@ -29,17 +29,19 @@ Class Polaczenie
                 If reset Then EnvChange(18, {0}, {0})
                 If typ = 1 OrElse typ = 3 OrElse typ = 14 Then r.BaseStream.Position = r.ReadUInt32()  ' ALL_HEADERS
                 Select Case typ
-                    Case 18 : W.Write(New Byte() {0, 0, 21, 0, 6, 1, 0, 27, 0, 1, 2, 0, 28, 0, 1, 4, 0, 29, 0, 1, &HFF, 15, 0, 7, &HD0, 0, 0, 2, 0, 0})
+                    Case 18  ' PRELOGIN: VERSION 15.0.2000, ENCRYPTION not supported, INSTOPT 0, MARS off
+                        W.Write(New Byte() {0, 0, 21, 0, 6, 1, 0, 27, 0, 1, 2, 0, 28, 0, 1, 4, 0, 29, 0, 1, &HFF, 15, 0, 7, &HD0, 0, 0, 2, 0, 0})
                     Case 16 : dalej = Login(dane)
                     Case 1 : WykonajTsql(Encoding.Unicode.GetString(r.ReadBytes(dane.Length)), Nothing, False)
                     Case 3 : Rpc(r)
                     Case 14 : Transakcja(r)
-                    Case 6 : Done(&H20, 0, 0)
+                    Case 6 : Done(&H20, 0, 0)  ' attention: acknowledged
                 End Select
                 Wyslij()
                 If Not dalej Then Exit Do
             Loop
-        Catch ex As IOException
+        Catch ex As Exception
+            If TypeOf ex IsNot IOException Then Console.WriteLine(ex)
         Finally
             If Baza IsNot Nothing Then Baza.Dispose()
             Klient.Close()
@@ -97,7 +99,13 @@ Class Polaczenie
             Done(2, 0, 0)
             Return False
         End If
-        Baza = OtworzBaze(nazwaBazy)
+        Try
+            Baza = OtworzBaze(nazwaBazy)
+        Catch ex As Exception
+            Blad(4060, 11, $"Cannot open database ""{nazwa}"": {ex.Message.Replace(vbLf, " ")}")
+            Done(2, 0, 0)
+            Return False
+        End Try
         EnvChange(1, BStr(nazwaBazy), BStr("master"))
         EnvChange(7, New Byte() {5}.Concat(Sortowanie).ToArray, {0})
         Dim prog = "Microsoft SQL Server"
@@ -364,7 +372,7 @@ Class Kolumna
         Dim m = Regex.Match(dekl.ToLower, "^\s*(\w+)\s*(?:\(\s*(\w+)\s*(?:,\s*(\d+))?\s*\))?")
         Typ = m.Groups(1).Value
         If m.Groups(2).Success Then
-            Dl = If(m.Groups(2).Value = "max", -1, CInt(m.Groups(2).Value))
+            Dl = If(m.Groups(2).Value = "max", -1, CInt(Math.Min(CLng(m.Groups(2).Value), Integer.MaxValue)))
             P = Math.Max(1, Math.Min(38, Dl))
         End If
         If m.Groups(3).Success Then S = Math.Min(P, CInt(m.Groups(3).Value))
@@ -380,16 +388,12 @@ Class Kolumna
             Case "ntext" : Typ = "nvarchar" : Dl = -1
             Case Else
                 Dim v = wartosci.Where(Function(x) Not IsDBNull(x)).ToList
-                If v.Count = 0 Then
-                    Typ = "int"
-                ElseIf v.All(Function(x) TypeOf x Is Long OrElse TypeOf x Is Integer) Then
+                If v.Count > 0 AndAlso v.All(Function(x) TypeOf x Is Long OrElse TypeOf x Is Integer) Then
                     Typ = If(v.All(Function(x) CLng(x) >= Integer.MinValue AndAlso CLng(x) <= Integer.MaxValue), "int", "bigint")
-                ElseIf v.All(Function(x) TypeOf x Is Double OrElse TypeOf x Is Long) Then
+                ElseIf v.Count > 0 AndAlso v.All(Function(x) TypeOf x Is Double OrElse TypeOf x Is Long) Then
                     Typ = "float"
-                ElseIf v.All(Function(x) TypeOf x Is Decimal) Then
-                    Typ = "decimal" : P = 38 : S = 4
                 Else
-                    Typ = "nvarchar" : Dl = Math.Max(1, v.Max(Function(x) x.ToString.Length))
+                    Typ = "nvarchar" : Dl = v.Select(Function(x) x.ToString.Length).DefaultIfEmpty(1).Max
                 End If
         End Select
         If Dl = 0 Then Dl = 1

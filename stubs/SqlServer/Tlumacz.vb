@@ -1,9 +1,10 @@
 ' T-SQL to SQLite translation of the stand-in for Microsoft SQL Server, and the procedure
 ' dbo.spxTwEwid_Select done by the stand-in over the product tables.
 ' Handled: [bracketed] names, dbo., N'' literals, -- comments, statements split on ";", SELECT TOP n,
-' LEN, + next to a string literal (concatenation), "if exists (select * from sysobjects ...) drop
+' LEN, (max), + next to a string literal (concatenation), "if exists (select * from sysobjects ...) drop
 ' table", ON [PRIMARY], ALTER TABLE ... ADD CONSTRAINT ... PRIMARY KEY (made a unique index), and
-' in CREATE TABLE text columns compare case-insensitively as in a _CI_ collation.
+' in CREATE TABLE text columns compare case-insensitively as in a _CI_ collation; sys.databases
+' lists the databases of settings.xml.
 Module Tlumacz
     Private Const IC As RegexOptions = RegexOptions.IgnoreCase
     Private ReadOnly Literal As New Regex("('(?:[^']|'')*'|--[^\r\n]*)")
@@ -25,6 +26,8 @@ Module Tlumacz
             s = Regex.Replace(s, "\bdbo\.", "", IC)
             s = Regex.Replace(s, "\)\s*ON\s+PRIMARY\b", ")", IC)
             s = Regex.Replace(s, "\bLEN\s*\(", "LENGTH(", IC)
+            s = Regex.Replace(s, "\(\s*max\s*\)", "(2147483647)", IC)
+            s = Regex.Replace(s, "\bsys\.databases\b", "(SELECT '" & String.Join("' AS name UNION ALL SELECT '", Bazy) & "' AS name)", IC)
             If przedLit Then s = Regex.Replace(Regex.Replace(s, "(?<![\w@#])N$", "", IC), "\+\s*$", "|| ")
             If poLit Then s = Regex.Replace(s, "^\s*\+", " ||")
             Dim kaw = s.Split(";"c)
@@ -44,7 +47,7 @@ Module Tlumacz
         Dim top = Regex.Match(s, "^SELECT\s+TOP\s*\(?\s*(\d+)\s*\)?\s", IC)
         If top.Success Then s = "SELECT " & s.Substring(top.Length) & " LIMIT " & top.Groups(1).Value
         If Regex.IsMatch(s, "^CREATE\s+TABLE\b", IC) Then
-            s = Regex.Replace(s, "\b(n?varchar|n?char|n?text)\b(\s*\(\s*(\d+|max)\s*\))?", "$0 COLLATE NOCASE", IC)
+            s = Regex.Replace(s, "\b(n?varchar|n?char|n?text)\b(\s*\(\s*\d+\s*\))?", "$0 COLLATE NOCASE", IC)
         End If
         wynik.Add(s)
     End Sub

@@ -4,10 +4,10 @@
 set -e
 cd "$(dirname "$0")"
 exe=bin/Debug/SqlServerStub.exe
-if [ ! -f $exe ] || [ -n "$(find . -maxdepth 1 \( -name '*.vb' -o -name '*.vbproj' \) -newer $exe)" ]; then
-  dotnet build SqlServerStub.vbproj -nologo -v q
-fi
 mkdir -p run
+if [ ! -f $exe ] || [ -n "$(find . -maxdepth 1 \( -name '*.vb' -o -name '*.vbproj' \) -newer $exe)" ]; then
+  dotnet build SqlServerStub.vbproj -nologo -v q >run/build.log || { cat run/build.log; exit 1; }
+fi
 if [ -f run/pid ] && kill -0 "$(cat run/pid)" 2>/dev/null; then echo "already running"; exit 0; fi
 port=$(sed -n 's:.*<port>\(.*\)</port>.*:\1:p' settings.xml)
 nohup mono $exe "$PWD/settings.xml" >run/log 2>&1 &

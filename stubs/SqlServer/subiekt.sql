@@ -59,6 +59,16 @@ CREATE TABLE tw_Cena (tc_Id int NOT NULL PRIMARY KEY, tc_IdTowar int, tc_CenaNet
   tc_CenaBrutto1 money, tc_CenaBrutto2 money, tc_CenaBrutto3 money);
 CREATE TABLE tw_KodKreskowy (kk_Id int NOT NULL PRIMARY KEY, kk_IdTowar int, kk_Kod varchar(20));
 
+-- Documents written by the Sfera stand-in (dok_Typ 1 = FZ purchase invoice) and their items
+CREATE TABLE dok__Dokument (dok_Id int NOT NULL PRIMARY KEY, dok_Typ int, dok_Podtyp int, dok_MagId int, dok_Nr int,
+  dok_NrPelny varchar(30), dok_NrPelnyOryg varchar(30), dok_OdbiorcaId int, dok_PlatnikId int, dok_DataWyst datetime,
+  dok_DataMag datetime, dok_DataOtrzym datetime, dok_DataZakonczenia datetime, dok_WartNetto money, dok_WartVat money,
+  dok_WartBrutto money, dok_KwGotowka money, dok_KwKredyt money, dok_PlatTermin datetime,
+  dok_TransakcjaRodzajOperacjiVat int, dok_Wystawil varchar(40));
+CREATE TABLE dok_Pozycja (ob_Id int NOT NULL PRIMARY KEY, ob_DokHanId int, ob_DokHanLp int, ob_TowId int, ob_TowRodzaj int,
+  ob_Ilosc money, ob_Jm varchar(10), ob_CenaNetto money, ob_CenaBrutto money, ob_WartNetto money, ob_WartVat money,
+  ob_WartBrutto money, ob_VatId int, ob_VatProc money, ob_MagId int, ob_Znak int);
+
 
 INSERT INTO sl_Panstwo VALUES (1, 'Polska', 'PL');
 INSERT INTO pd__Podmiot VALUES (1, 'demo@example.com', '', '', 0);
@@ -127,3 +137,4 @@ INSERT INTO tw_Cena VALUES (1, 1, 250, 399, 349, 329, 490.77, 429.27, 404.67),
 
 INSERT INTO ins_ident (ido_nazwa, ido_wartosc, ido_minIdValue) VALUES ('adr__Ewid', 8, 0), ('kh__Kontrahent', 7, 0),
   ('pd_Uzytkownik', 2, 0), ('sl_Magazyn', 2, 0), ('tw__Towar', 10, 0), ('tw_Cena', 10, 0), ('tw_KodKreskowy', 2, 0);
+INSERT INTO ins_ident (ido_nazwa, ido_wartosc, ido_minIdValue) VALUES ('dok__Dokument', 0, 0), ('dok_Pozycja', 0, 0);
