@@ -82,7 +82,7 @@ Public Class Konfiguracja_RALSAZA
     ''' The trial check; False means the program may not run. A licensed run (demo False) goes on. A demo
     ''' run up to DemoData goes on with the trial message (KomAktywacja the first time in this database,
     ''' recorded as configuration 0, then KomTestowa). After DemoData only the DEMO entity (NIP
-    ''' 111-11-11-111) goes on, with lb_werDemo shown; any other entity is refused. Both get KomDemo.
+    ''' 111-11-11-111) goes on, with lb_werDemo shown; any other entity is refused with KomDemo.
     ''' DemoData and demo are never changed here. The templates' &lt;RegProj&gt;, &lt;DemoData&gt;, &lt;cr&gt;
     ''' (line break), &lt;c&gt; and &lt;b&gt; (dropped) are filled in; BezKomunikatu shows no message.
     ''' </summary>
@@ -111,7 +111,6 @@ Public Class Konfiguracja_RALSAZA
 
         If Wspolne_RALSAZA.SprawdzNip(mycon, NipDemo, False) Then
             lb_werDemo.Visible = True
-            pokaz(KomDemo)
             Return True
         End If
         pokaz(KomDemo & "<cr><cr>Wybrany podmiot nie jest podmiotem DEMO - program zostanie zamknięty.")

@@ -44,7 +44,7 @@ Public Class RALSAZALicense
         Aktualna = Me
     End Sub
 
-    Public ReadOnly Property PlikDomyslny As String
+    Private ReadOnly Property PlikDomyslny As String
         Get
             Return Path.Combine(PKatalog, "Licencja_" & PProgramNr.ToString & ".lic")
         End Get

@@ -5,8 +5,8 @@ Namespace TelnoRoCom
 ''' Database dialog: server, Windows or SQL authentication, login, password and the entity database,
 ''' chosen from the server's databases. The values are kept in HKCU\Software\&lt;RegProj&gt; (a
 ''' NrKonfiguracji above 0 adds \Baza&lt;n&gt;), the password encrypted for the user; the chosen database
-''' only with ZapiszWybranaBaze. The com_* values come from start parameters /OPERATOR_ID=, /OPERATOR=,
-''' /HASLO=, /MAGAZYN_ID= (and optional /SERWER=, /BAZA=) given when the ERP starts the program.
+''' only with ZapiszWybranaBaze. The com_* values (an operator and warehouse handed on when the ERP itself
+''' starts the program) stay empty: no ERP starts it here.
 ''' </summary>
 Public Class fm_konfiguracja_bazy
     Public Enum ZapiszWybranaBazeEnum
@@ -49,8 +49,7 @@ Public Class fm_konfiguracja_bazy
     Public ReadOnly Property com_GTMagId As Integer
 
     ''' <summary>
-    ''' Reads the saved values (Serwer, Login, Haslo, WinAuth give the defaults) and the start parameters
-    ''' (ParametryUruchomienia, or the command line when empty). Produkt above 0 lists only databases
+    ''' Reads the saved values (Serwer, Login, Haslo, WinAuth give the defaults). Produkt above 0 lists only databases
     ''' with an entity (pd__Podmiot). False when the registry key cannot be read.
     ''' </summary>
     Public Function Init(ByVal fm As Form, ByVal NrKonfiguracji As Integer, ByVal RegProj As String, ByVal NazwaProgramu As String, ByVal Produkt As Integer,
@@ -78,21 +77,6 @@ Public Class fm_konfiguracja_bazy
             Wspolne_RALSAZA.blad("Błąd odczytu ustawień bazy danych z rejestru", ex)
             Return False
         End Try
-
-        Dim p As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
-        For Each a In If(String.IsNullOrEmpty(ParametryUruchomienia), Environment.GetCommandLineArgs().Skip(1).ToArray, ParametryUruchomienia.Split(" "c))
-            Dim i = a.IndexOf("="c)
-            If a.StartsWith("/") AndAlso i > 1 Then p(a.Substring(1, i - 1)) = a.Substring(i + 1)
-        Next
-        If p.ContainsKey("OPERATOR_ID") AndAlso p.ContainsKey("MAGAZYN_ID") AndAlso Val(p("OPERATOR_ID")) > 0 AndAlso Val(p("MAGAZYN_ID")) > 0 Then
-            _com_dll = True
-            _com_GTUserID = CInt(Val(p("OPERATOR_ID")))
-            _com_GTMagId = CInt(Val(p("MAGAZYN_ID")))
-            If p.ContainsKey("OPERATOR") Then _com_GTUserNazwiskoImie = p("OPERATOR")
-            If p.ContainsKey("HASLO") Then _com_GTUserPasswd = p("HASLO")
-            If p.ContainsKey("SERWER") Then _SQLServerNazwa = p("SERWER")
-            If p.ContainsKey("BAZA") Then _SQLWybranaBaza = p("BAZA")
-        End If
 
         _fmResult = SQLWybranaBaza <> ""
         tx_serwer.Text = SQLServerNazwa

@@ -165,7 +165,7 @@ Partial Public Class Form1
                 End If
             End If
 
-            ' True here means the program may not run; the texts are templates whose <RegProj> and
+            ' False here means the program may not run; the texts are templates whose <RegProj> and
             ' <DemoData> are filled in by the call.
             If Not Konfiguracja_RALSAZA.SprawdzWersjaDemoCzasowa(ProgramNumer, demo, WersjaDoPisania, WersjaUprawenien, Myconn.SqlConn, Reg_Proj, DemoData, Licencja_Numer, lb_werDemo, okNip, False,
                     "<c><b>Aktywowano czasową wersję próbną programu <RegProj></b><cr>Wersja DEMO aktywna do dnia: <DemoData><cr>Po minięciu okresu testowego funkcjonalność programu zostanie ograniczona do pracy z podmiotem DEMO o NIP 111-11-11-111",
