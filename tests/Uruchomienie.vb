@@ -46,6 +46,9 @@ Public Module Uruchomienie
                  ' The licence checks of Form1_Shown are where the test begins behind: the window is shown without them.
                  GetType(Windows.Forms.Form).GetEvent("Shown").RemoveEventHandler(f, [Delegate].CreateDelegate(GetType(EventHandler), f, "Form1_Shown"))
                  f.Show()
+                 ' What Form1_Shown does before the licence check.
+                 f.GetType().GetField("culture", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(f, Globalization.CultureInfo.CreateSpecificCulture("pl-PL"))
+                 Wywolaj(f, "info_stop")
                  With Form1.Myconn
                      .SqlSrv = "127.0.0.1" : .SqlBaza = "DEMO" : .SqlLogin = "sa" : .SqlHaslo = "Sfera2026" : .WinAuth = False
                      .GTUserNazwiskoImie = "Szef" : .GTUserHaslo = "szef" : .GTUserId = 1 : .GTMagazynId = 1

@@ -126,20 +126,20 @@ Partial Public Class Form1
 
         fr.dgvF2Dane.Columns("tw_nazwa").FillWeight = 200
 
-        fr.dgvF2Dane.Columns("st_Stan").Visible = True
-        fr.dgvF2Dane.Columns("st_Stan").HeaderText = "Stan"
-        fr.dgvF2Dane.Columns("st_Stan").DisplayIndex = 2
-        fr.dgvF2Dane.Columns("st_Stan").FillWeight = 60
-        fr.dgvF2Dane.Columns("st_Stan").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        fr.dgvF2Dane.Columns("st_Stan").DefaultCellStyle.Format = "###,##0.000"
+        fr.dgvF2Dane.Columns("st_stan").Visible = True
+        fr.dgvF2Dane.Columns("st_stan").HeaderText = "Stan"
+        fr.dgvF2Dane.Columns("st_stan").DisplayIndex = 2
+        fr.dgvF2Dane.Columns("st_stan").FillWeight = 60
+        fr.dgvF2Dane.Columns("st_stan").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        fr.dgvF2Dane.Columns("st_stan").DefaultCellStyle.Format = "###,##0.000"
 
-        fr.dgvF2Dane.Columns("tw_VAT").Visible = True
-        fr.dgvF2Dane.Columns("tw_VAT").HeaderText = "VAT"
-        fr.dgvF2Dane.Columns("tw_VAT").DisplayIndex = 4
+        fr.dgvF2Dane.Columns("tw_vat").Visible = True
+        fr.dgvF2Dane.Columns("tw_vat").HeaderText = "VAT"
+        fr.dgvF2Dane.Columns("tw_vat").DisplayIndex = 4
 
-        fr.dgvF2Dane.Columns("tw_VAT").AutoSizeMode = DataGridViewAutoSizeColumnMode.None
-        fr.dgvF2Dane.Columns("tw_VAT").Resizable = DataGridViewTriState.NotSet
-        fr.dgvF2Dane.Columns("tw_VAT").Width = 70
+        fr.dgvF2Dane.Columns("tw_vat").AutoSizeMode = DataGridViewAutoSizeColumnMode.None
+        fr.dgvF2Dane.Columns("tw_vat").Resizable = DataGridViewTriState.NotSet
+        fr.dgvF2Dane.Columns("tw_vat").Width = 70
         fr.dgvF2Dane.EnableHeadersVisualStyles = True
 
         fr.dgvF2Dane.Sort(fr.dgvF2Dane.Columns("tw_symbol"), System.ComponentModel.ListSortDirection.Ascending)

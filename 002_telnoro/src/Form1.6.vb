@@ -48,7 +48,7 @@ Partial Public Class Form1
             ' header read that way must then match a Uni form, and uni switches the date fallback
             ' below to day-month-year parsing.
             If ln = lnPor OrElse ln = lnPor1 OrElse ln = lnPor2Uni Then
-            ElseIf lnPor3Uni Then
+            ElseIf ln <> lnPor3Uni Then
                 If ln = lnPor2Win Or ln = lnPor3Win Then
                     m1.Close()
                     m1 = New System.IO.StreamReader(plik, System.Text.Encoding.UTF8)
@@ -493,7 +493,7 @@ exit_import_torsalin:
         ' cell text.
         Dim c_short_connection_string As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & plik.Trim() & ";Extended Properties=""Excel 8.0;HDR=No"";Persist Security Info=False"
 
-        Dim objoleconn As New OleDbConnection
+        Dim objoleconn As OleDbConnection
 
         tEAN = 0
         tTOWAR = 0
@@ -510,7 +510,7 @@ exit_import_torsalin:
         ds_wstaw.Clear()
 
         Try
-            objoleconn.ConnectionString = (c_short_connection_string)
+            objoleconn = New OleDbConnection(c_short_connection_string)
             objoleconn.Open()
         Catch ex As Exception
             blad("Bład dostępu do pliku.", ex)

@@ -262,7 +262,7 @@ Public Class fm_ListaTw
             Select Case LTwParCoWyswietlic
                 Case 0 ' F3
                     LoTw.Zamknij()
-                    Runtime.InteropServices.Marshal.ReleaseComObject(LoTw)
+                    If Runtime.InteropServices.Marshal.IsComObject(LoTw) Then Runtime.InteropServices.Marshal.ReleaseComObject(LoTw)
                     LoTw = Nothing
                 Case 1 'F4
                     Dim rs As DataRow()
@@ -297,11 +297,11 @@ Public Class fm_ListaTw
                     End If
 
                     LoTw.Zamknij()
-                    Runtime.InteropServices.Marshal.ReleaseComObject(LoTw)
+                    If Runtime.InteropServices.Marshal.IsComObject(LoTw) Then Runtime.InteropServices.Marshal.ReleaseComObject(LoTw)
                     LoTw = Nothing
                 Case 2 ' ctrl+r
                     LoTw.Zamknij()
-                    Runtime.InteropServices.Marshal.ReleaseComObject(LoTw)
+                    If Runtime.InteropServices.Marshal.IsComObject(LoTw) Then Runtime.InteropServices.Marshal.ReleaseComObject(LoTw)
                     LoTw = Nothing
             End Select
 

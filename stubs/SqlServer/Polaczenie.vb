@@ -273,7 +273,12 @@ Class Polaczenie
                 rd.GetValues(v)
                 wiersze.Add(v)
             End While
-            Dim kol = Enumerable.Range(0, rd.FieldCount).Select(Function(j) New Kolumna(rd.GetName(j), rd.GetDataTypeName(j), wiersze.Select(Function(x) x(j)))).ToArray
+            ' SQL Server names a column as the select list spells it; SQLite gives the declared spelling.
+            Dim lista = Regex.Match(cmd.CommandText, "^.*?\bFROM\b", RegexOptions.IgnoreCase Or RegexOptions.Singleline).Value
+            Dim kol = Enumerable.Range(0, rd.FieldCount).Select(Function(j)
+                                                                    Dim m = Regex.Match(lista, "(?<![\w@])" & Regex.Escape(rd.GetName(j)) & "(?!\w)", RegexOptions.IgnoreCase)
+                                                                    Return New Kolumna(If(m.Success, m.Value, rd.GetName(j)), rd.GetDataTypeName(j), wiersze.Select(Function(x) x(j)))
+                                                                End Function).ToArray
             W.Write(CByte(&H81)) : W.Write(CUShort(kol.Length))  ' COLMETADATA
             For Each k In kol
                 W.Write(0) : W.Write(CUShort(1))  ' user type, flags: nullable
