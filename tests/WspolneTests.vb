@@ -131,15 +131,15 @@ Public Class WspolneTests
         Using c = Polacz()
             Assert.False(lic.ReadLicenseDB(c, True, plik, False))
         End Using
+        File.Delete(plik)
     End Sub
 
     <Fact>
     Public Sub TrialPastItsDateGoesOnOnlyForTheDemoEntity()
         Dim dataDemo = New Date(2016, 6, 15)
-        Using c = Polacz()
+        Using c = Polacz(), lb As New Label With {.Visible = False}
             Dim demo = True, wersja = 999, dd = dataDemo, nr = 0, nip = "111-11-11-111"
-            Dim lb As New Label With {.Visible = False}
-            Assert.True(Konfiguracja_RALSAZA.SprawdzWersjaDemoCzasowa(6, demo, False, wersja, c, "TelnoRo", dd, nr, lb, nip, True, "", "", ""))
+            Assert.True(Konfiguracja_RALSAZA.SprawdzWersjaDemoCzasowa(6, demo, False, wersja, c, "Test", dd, nr, lb, nip, True, "", "", ""))
             Assert.True(lb.Visible)
             Assert.True(demo)
             Assert.Equal(dataDemo, dd)
@@ -147,7 +147,7 @@ Public Class WspolneTests
             lb.Visible = False
             Wykonaj(c, "UPDATE adr__Ewid SET adr_NIP = @nip WHERE adr_TypAdresu = 8", "@nip", "521-000-99-99")
             Try
-                Assert.False(Konfiguracja_RALSAZA.SprawdzWersjaDemoCzasowa(6, demo, False, wersja, c, "TelnoRo", dd, nr, lb, nip, True, "", "", ""))
+                Assert.False(Konfiguracja_RALSAZA.SprawdzWersjaDemoCzasowa(6, demo, False, wersja, c, "Test", dd, nr, lb, nip, True, "", "", ""))
                 Assert.False(lb.Visible)
                 Assert.True(demo)
             Finally

@@ -43,7 +43,12 @@ Partial Public Class Form1
         Dim dokInstrukcja As String = Path.Combine(dir_main, "Instrukcja do Dystrybutor GT.pdf")
         ' A missing manual is skipped without a message.
         If File.Exists(dokInstrukcja) Then
-            Process.Start(dokInstrukcja)
+            Try
+                Process.Start(dokInstrukcja)
+            Catch ex As System.ComponentModel.Win32Exception
+                ' Mono opens no document itself: the desktop's opener (xdg-open) does.
+                Process.Start("xdg-open", """" & dokInstrukcja & """")
+            End Try
         End If
     End Sub
 
@@ -181,7 +186,8 @@ Partial Public Class Form1
             info_strart()
 
             Try
-                rs = client.GetFakturyList()
+                ' Called off the window's thread: Mono's WCF client, waited on from there, can stall until its timeout.
+                rs = Threading.Tasks.Task.Run(Function() client.GetFakturyList()).GetAwaiter().GetResult()
                 info_stop()
                 bd_Faktury.DataSource = rs.FakturyList
                 bd_Faktury.DataMember = ""

@@ -94,7 +94,8 @@ Partial Public Class Form1
 
     Public Shared DemoData As Date = CDate("2016-06-15")
     Public Shared ReadOnly GTMagazyn As New GT_WyborMagazynu
-    Private Shared ReadOnly MaxPDFDIR As String = "c:\Moje dokumenty\EFaktura\MX Solution"
+    ' With the system's separator: under Mono a folder c:/Moje dokumenty/... in the working folder.
+    Private Shared ReadOnly MaxPDFDIR As String = "c:\Moje dokumenty\EFaktura\MX Solution".Replace("\"c, IO.Path.DirectorySeparatorChar)
     Private Shared ISGETIT As Boolean = False
 
     Public Shared KhPolaWlasne As String()
@@ -271,7 +272,7 @@ Partial Public Class Form1
 
         DtFs_web.Columns.Add("fa_id", Type.GetType("System.Int16"))
         DtFs_web.Columns.Add("fa_wybr", Type.GetType("System.Boolean"))
-        DtFs_web.Columns.Add("fa_DataWyst", Type.GetType("System.DateTime"))
+        DtFs_web.Columns.Add("fa_dataWyst", Type.GetType("System.DateTime"))
         DtFs_web.Columns.Add("fa_NrOryg", Type.GetType("System.String"))
         DtFs_web.Columns.Add("fa_WartNetto", Type.GetType("System.Decimal"))
         DtFs_web.Columns.Add("fa_WartBrutto", Type.GetType("System.Decimal"))

@@ -189,7 +189,7 @@ Public Class fm_PoprawPowiazania
                     Dim idtw As Integer = row("twdp_twid")
                     For i As Integer = 0 To dgvTowary.Rows.Count - 1
                         If dgvTowary.Rows(i).Cells("tw_id").Value = idtw Then
-                            dgvTowary.CurrentCell = Me.dgvTowary("tw_symbol", i)
+                            dgvTowary.CurrentCell = Me.dgvTowary("tw_Symbol", i)
                             Exit Sub
                         End If
                     Next
@@ -304,17 +304,17 @@ Public Class fm_PoprawPowiazania
 
         dgvTowary.Columns("tw_id").Visible = False
 
-        dgvTowary.Columns("tw_symbol").Visible = True
-        dgvTowary.Columns("tw_symbol").HeaderText = "Symbol towaru"
-        dgvTowary.Columns("tw_symbol").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
-        dgvTowary.Columns("tw_symbol").FillWeight = 100
-        dgvTowary.Columns("tw_symbol").DisplayIndex = 0
+        dgvTowary.Columns("tw_Symbol").Visible = True
+        dgvTowary.Columns("tw_Symbol").HeaderText = "Symbol towaru"
+        dgvTowary.Columns("tw_Symbol").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
+        dgvTowary.Columns("tw_Symbol").FillWeight = 100
+        dgvTowary.Columns("tw_Symbol").DisplayIndex = 0
 
-        dgvTowary.Columns("tw_nazwa").HeaderText = "Nazwa towaru"
-        dgvTowary.Columns("tw_nazwa").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
-        dgvTowary.Columns("tw_nazwa").FillWeight = 200
-        dgvTowary.Columns("tw_nazwa").DisplayIndex = 1
-        dgvTowary.Columns("tw_nazwa").Visible = True
+        dgvTowary.Columns("tw_Nazwa").HeaderText = "Nazwa towaru"
+        dgvTowary.Columns("tw_Nazwa").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
+        dgvTowary.Columns("tw_Nazwa").FillWeight = 200
+        dgvTowary.Columns("tw_Nazwa").DisplayIndex = 1
+        dgvTowary.Columns("tw_Nazwa").Visible = True
 
         dgvTowary.Columns("tw_JednMiary").HeaderText = "j.m."
         dgvTowary.Columns("tw_JednMiary").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
@@ -373,7 +373,7 @@ Public Class fm_PoprawPowiazania
         ' ustawiam bieżący wiersz, jeśli jest nowo utworzony
         For i As Integer = 0 To dgvTowary.Rows.Count - 1
             If dgvTowary.Rows(i).Cells("tw_id").Value = idtowaru Then
-                dgvTowary.CurrentCell = Me.dgvTowary("tw_symbol", i)
+                dgvTowary.CurrentCell = Me.dgvTowary("tw_Symbol", i)
                 Exit Sub
             End If
         Next
@@ -417,7 +417,7 @@ Public Class fm_PoprawPowiazania
 
         ' szukane 
         If dgvTowary.SortedColumn Is Nothing Then
-            kolumna = dgvTowary.Columns("tw_symbol").Index
+            kolumna = dgvTowary.Columns("tw_Symbol").Index
         Else
             kolumna = dgvTowary.SortedColumn.Index
         End If

@@ -1,4 +1,11 @@
 Public Class fm_WybierzFakturyWeb
+    Public Sub New()
+        InitializeComponent()
+        ' Mono's grid binds anew when its handle is made, dropping the column settings the callers
+        ' make after binding it; the handle is made here, before they bind.
+        Dim h As IntPtr = fs.Handle
+    End Sub
+
     Private Sub bt_anuluj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_anuluj.Click
         ' Sets the shared abort flag before closing, so the caller can tell a cancel from a
         ' confirm. OK only closes.

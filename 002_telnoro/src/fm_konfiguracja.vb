@@ -198,6 +198,9 @@ Public Class fm_konfiguracja
         Form1.max_symbol = Me.tx_max.Text.Trim
         Form1.abcdata_symbol = tx_abcdata.Text.Trim
         Form1.yamo_symbol = tx_yamo.Text.Trim
+        Form1.ab_symbol = tx_ab.Text.Trim
+        Form1.MAX_ListaFS = tx_max_link_listaFS.Text.Trim
+        Form1.MAX_Faktura = tx_max_link_fs.Text.Trim
         Form1.Torsalin_userName = Me.inc_login.Text.Trim
         Form1.Torsalin_password = Me.inc_haslo.Text.Trim
         Form1.WyborTowarowWlasne = (Me.cb_towary.SelectedIndex = 0)
