@@ -54,16 +54,6 @@ Public Class MatchingTests
         Return wynik
     End Function
 
-    Private Shared Function Wartosc(sql As String, ParamArray p As Object()) As Object
-        Using c As New SqlConnection(Polaczenie), k As New SqlCommand(sql, c)
-            c.Open()
-            For i = 0 To p.Length - 1
-                k.Parameters.AddWithValue("@p" & i, p(i))
-            Next
-            Return k.ExecuteScalar()
-        End Using
-    End Function
-
     Private Shared Function Unikalny(przedrostek As String) As String
         Return przedrostek & DateTime.Now.Ticks.ToString().Substring(9)
     End Function

@@ -25,12 +25,9 @@ Public Class MenuTests
     Public Sub ZmianaMagazynuIOdswiezenieCzytajaJegoStany()
         Dim f = Uruchom()
         Dim stany As New Dictionary(Of Integer, Decimal)
-        Using c As New SqlConnection(Polaczenie)
-            c.Open()
-            For Each m In {1, 2}
-                stany(m) = CDec(New SqlCommand("SELECT st_Stan FROM tw_Stan WHERE st_TowId=1 AND st_MagId=" & m, c).ExecuteScalar())
-            Next
-        End Using
+        For Each m In {1, 2}
+            stany(m) = CDec(Wartosc("SELECT st_Stan FROM tw_Stan WHERE st_TowId=1 AND st_MagId=@p0", m))
+        Next
         Assert.NotEqual(stany(1), stany(2))
         Dim stan = Function() CDec(Form1.DtTowary.Select("tw_id=1")(0)("st_stan"))
         Try

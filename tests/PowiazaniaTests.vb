@@ -6,15 +6,6 @@ Imports Xunit
 
 ''' <summary>The mapping editor (Dane → Modyfikacja powiązań towarów, fm_PoprawPowiazania).</summary>
 Public Class PowiazaniaTests
-    Private Shared Function Ile(sql As String, id As Integer) As Integer
-        Using c As New SqlConnection(Polaczenie)
-            c.Open()
-            Dim k As New SqlCommand(sql, c)
-            k.Parameters.AddWithValue("@id", id)
-            Return CInt(k.ExecuteScalar())
-        End Using
-    End Function
-
     <Fact>
     Public Sub EdycjaPowiazanDodajeTowarIUsuwaPowiazania()
         Dim f = Uruchom()
@@ -65,10 +56,10 @@ Public Class PowiazaniaTests
             Odpowiedzi.Clear()
         End Try
         If blad IsNot Nothing Then blad.Throw()
-        Assert.Equal(Ile("SELECT COUNT(*) FROM tw__Towar WHERE tw_Id<>@id", 0), towarow)
+        Assert.Equal(CInt(Wartosc("SELECT COUNT(*) FROM tw__Towar WHERE tw_Id<>@p0", 0)), towarow)
         Assert.Equal(2, powiazan)
         Assert.Equal(1, kody.Count)
-        Assert.Equal(0, Ile("SELECT COUNT(*) FROM tw__Towar WHERE tw_Id=@id", id))
-        Assert.Equal(0, Ile("SELECT COUNT(*) FROM ralsaza_twdp_dopasuj WHERE twdp_twid=@id", id))
+        Assert.Equal(0, CInt(Wartosc("SELECT COUNT(*) FROM tw__Towar WHERE tw_Id=@p0", id)))
+        Assert.Equal(0, CInt(Wartosc("SELECT COUNT(*) FROM ralsaza_twdp_dopasuj WHERE twdp_twid=@p0", id)))
     End Sub
 End Class

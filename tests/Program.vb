@@ -60,6 +60,17 @@ Public Module Program
         Next
     End Sub
 
+    ''' <summary>One value read from the stand-in database; the values go in as @p0, @p1, ...</summary>
+    Public Function Wartosc(sql As String, ParamArray p As Object()) As Object
+        Using c As New SqlClient.SqlConnection(Polaczenie), k As New SqlClient.SqlCommand(sql, c)
+            c.Open()
+            For i = 0 To p.Length - 1
+                k.Parameters.AddWithValue("@p" & i, p(i))
+            Next
+            Return k.ExecuteScalar()
+        End Using
+    End Function
+
     ''' <summary>Calls a member of the program that its own code reaches, public or not.</summary>
     Public Function Wywolaj(cel As Object, nazwa As String, ParamArray args As Object()) As Object
         Dim t = If(TypeOf cel Is Type, DirectCast(cel, Type), cel.GetType())

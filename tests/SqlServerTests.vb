@@ -4,8 +4,6 @@ Imports Xunit
 
 ' The program's SQL texts through SqlClient on the SQL Server stand-in (started by the test script).
 Public Class SqlServerTests
-    Private Const Polaczenie = "Data Source=127.0.0.1;Initial Catalog=DEMO;User ID=sa;Password=Sfera2026"
-
     Private Shared Function Otworz() As SqlConnection
         Dim c As New SqlConnection(Polaczenie)
         c.Open()

@@ -15,8 +15,6 @@ End Class
 
 <Collection("Baza DEMO")>
 Public Class WspolneTests
-    Private Const Polaczenie As String = "Data Source=127.0.0.1;Initial Catalog=DEMO;User ID=sa;Password=Sfera2026"
-
     Private Shared Function Polacz() As SqlConnection
         Dim c As New SqlConnection(Polaczenie)
         c.Open()
