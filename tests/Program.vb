@@ -60,6 +60,13 @@ Public Module Program
         Next
     End Sub
 
+    ''' <summary>An open connection to the stand-in database.</summary>
+    Public Function Polacz() As SqlClient.SqlConnection
+        Dim c As New SqlClient.SqlConnection(Polaczenie)
+        c.Open()
+        Return c
+    End Function
+
     ''' <summary>One value read from the stand-in database; the values go in as @p0, @p1, ...</summary>
     Public Function Wartosc(sql As String, ParamArray p As Object()) As Object
         Using c As New SqlClient.SqlConnection(Polaczenie), k As New SqlClient.SqlCommand(sql, c)

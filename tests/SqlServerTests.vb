@@ -4,12 +4,6 @@ Imports Xunit
 
 ' The program's SQL texts through SqlClient on the SQL Server stand-in (started by the test script).
 Public Class SqlServerTests
-    Private Shared Function Otworz() As SqlConnection
-        Dim c As New SqlConnection(Polaczenie)
-        c.Open()
-        Return c
-    End Function
-
     Private Shared Function Wypelnij(c As SqlConnection, sql As String) As DataTable
         Dim dt As New DataTable
         Using da As New SqlDataAdapter(sql, c)
@@ -26,7 +20,7 @@ Public Class SqlServerTests
 
     <Fact>
     Public Sub LoadInitialDataAndReloadTowaryFillTablesWithTheTypesTheCodeReads()
-        Using c = Otworz()
+        Using c = Polacz()
             Dim dt = Wypelnij(c, "SELECT twp_Nazwa1, twp_Nazwa2, twp_Nazwa3, twp_Nazwa4, twp_Nazwa5, twp_Nazwa6, twp_Nazwa7, twp_Nazwa8 from tw_parametr")
             Assert.Equal("Gwarancja", dt.Rows(0)("twp_Nazwa1"))
             Assert.Single(Wypelnij(c, "SELECT khp_Nazwa1, khp_Nazwa2, khp_Nazwa3, khp_Nazwa4, khp_Nazwa5, khp_Nazwa6, khp_Nazwa7, khp_Nazwa8 from kh_parametrG").Rows)
@@ -75,7 +69,7 @@ Public Class SqlServerTests
 
     <Fact>
     Public Sub CreateTableTwdpThenMappingsAreSavedReadAndDeletedInTransactions()
-        Using c = Otworz()
+        Using c = Polacz()
             Dim trans = c.BeginTransaction
             Dim cmd As New SqlCommand With {.Connection = c, .Transaction = trans}
             cmd.CommandText = "if exists (select * from sysobjects where id = object_id('[dbo].[ralsaza_twdp_dopasuj]') and xtype = 'U')" &

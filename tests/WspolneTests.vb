@@ -15,12 +15,6 @@ End Class
 
 <Collection("Baza DEMO")>
 Public Class WspolneTests
-    Private Shared Function Polacz() As SqlConnection
-        Dim c As New SqlConnection(Polaczenie)
-        c.Open()
-        Return c
-    End Function
-
     Private Shared Sub Wykonaj(c As SqlConnection, sql As String, ParamArray p As Object())
         Using cmd As New SqlCommand(sql, c)
             For i = 0 To p.Length - 1 Step 2
