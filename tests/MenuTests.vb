@@ -1,6 +1,7 @@
 Imports System.Data.SqlClient
 Imports System.IO
 Imports System.Net
+Imports System.Reflection
 Imports System.Threading
 Imports System.Windows.Forms
 Imports telnoro
@@ -105,6 +106,10 @@ Public Class MenuTests
         NaUI(Sub() f.mnu_oprg.PerformClick())
         Dialog = Nothing
         Assert.StartsWith("Brak ważnej licencji programu.", licencja)
+        ' Its name and version are the program's own (Application reads them from telnoro.exe when it runs).
+        Dim program = GetType(Form1).Assembly
+        Assert.Equal("Dystrybutor GT", program.GetCustomAttribute(Of AssemblyProductAttribute).Product)
+        Assert.StartsWith(Form1.Reg_Proj_Wersja.Split(" "c)(0), program.GetCustomAttribute(Of AssemblyInformationalVersionAttribute).InformationalVersion)
 
         ' The licence item (added as the start does, after the licence check) shows what that check read.
         Komunikaty.Clear()

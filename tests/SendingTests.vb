@@ -18,19 +18,19 @@ Public Class SendingTests
 
     <Fact>
     Public Sub InvoicesBecomeFzDocumentsWithTheDemoLimit()
-        Dim a = "FA/" & DateTime.Now.Ticks.ToString().Substring(9), b = a & "B"
+        Dim b = "FA/" & DateTime.Now.Ticks.ToString().Substring(9), a = b & "A"
         MatchingTests.Ustaw(mapujEan:=1)
         Try
             NaUI(Sub()
                      Form1.DtDokumenty.Clear() : Form1.DtPozycje.Clear() : Form1.DtImport.Clear()
                      Assert.True(f.load_initial_data(3))
-                     ' A: three lines, due date from ACTION's payment form (14 days). B: paid in cash, the
-                     ' wholesaler's VAT 0.01 above the computed one.
+                     ' B, first in the grid: two lines, paid in cash, the wholesaler's VAT 0.01 above the
+                     ' computed one. A: three lines, due date from ACTION's payment form (14 days).
+                     Linia(b, "5901234006668", 9.5D, 4, Date.Today, 60D, 13.81D, 73.81D)
+                     Linia(b, "5901234007771", 22D, 1, Date.Today, 60D, 13.81D, 73.81D)
                      Linia(a, "5901234001113", 250D, 2, #1/1/1990#)
                      Linia(a, "5901234003339", 40D, 1, #1/1/1990#)
                      Linia(a, "5901234004442", 35D, 3, #1/1/1990#)
-                     Linia(b, "5901234006668", 9.5D, 4, Date.Today, 60D, 13.81D, 73.81D)
-                     Linia(b, "5901234007771", 22D, 1, Date.Today, 60D, 13.81D, 73.81D)
                      Assert.True(CBool(Wywolaj(f, "przetworz_import", "ACTION")))
                      Wywolaj(f, "ustaw_dane")
                      Komunikaty.Clear()
@@ -39,10 +39,10 @@ Public Class SendingTests
         Finally
             MatchingTests.Ustaw()
         End Try
-        ' Demo mode: only the first two lines of A, and the program says so.
+        ' Demo mode: only the first two lines of A, and the program says so; B, not last, is whole.
         Assert.Equal({"Przeniesiono tylko 2 pierwsze pozycje z faktury " & a}, Komunikaty)
         Using c As New SqlConnection(Polaczenie), k As New SqlCommand("SELECT dok_NrPelnyOryg, dok_Typ, dok_PlatnikId, dok_WartNetto, dok_WartVat, dok_WartBrutto, dok_KwGotowka, dok_KwKredyt, dok_PlatTermin, " &
-                "(SELECT COUNT(*) FROM dok_Pozycja WHERE ob_DokHanId=dok_Id), (SELECT SUM(ob_Ilosc) FROM dok_Pozycja WHERE ob_DokHanId=dok_Id) FROM dok__Dokument WHERE dok_NrPelnyOryg IN (@a, @b) ORDER BY dok_Id", c)
+                "(SELECT COUNT(*) FROM dok_Pozycja WHERE ob_DokHanId=dok_Id), (SELECT SUM(ob_Ilosc) FROM dok_Pozycja WHERE ob_DokHanId=dok_Id) FROM dok__Dokument WHERE dok_NrPelnyOryg IN (@a, @b) ORDER BY dok_NrPelnyOryg DESC", c)
             c.Open()
             k.Parameters.AddWithValue("@a", a) : k.Parameters.AddWithValue("@b", b)
             Dim t As New DataTable

@@ -1,6 +1,7 @@
 Imports System.Data
 Imports System.Data.SqlClient
 Imports System.IO
+Imports System.Reflection
 Imports System.Windows.Forms
 Imports System.Xml
 Imports TelnoRoCom
@@ -144,6 +145,34 @@ Public Class WspolneTests
                 Assert.True(demo)
             Finally
                 Wykonaj(c, "UPDATE adr__Ewid SET adr_NIP = @nip WHERE adr_TypAdresu = 8", "@nip", "111-11-11-111")
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LicenceForTheEntityGivesTheLicensedRun()
+        Dim poprzednia = RALSAZALicense.Aktualna
+        Dim lic As New RALSAZALicense(6, 210, Path.GetTempPath(), "Test", -1)
+        Dim ustaw = Sub(pole As String, wartosc As Object) GetType(RALSAZALicense).GetField(pole, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(lic, wartosc)
+        ' The state of a signed licence as ReadLicense leaves it; no key and no file.
+        ustaw("_Odczytana", True) : ustaw("_Blad", "") : ustaw("_NIP", "5261040828") : ustaw("_Numer", 4711) : ustaw("_WersjaUprawnien", 215)
+        Using c = Polacz(), lb As New Label With {.Visible = False}
+            Dim demo = True, wersja = 999, dd = New Date(2016, 6, 15), nr = 0, nip = "111-111-11-11"
+            Wykonaj(c, "UPDATE adr__Ewid SET adr_NIP = @nip WHERE adr_TypAdresu = 8", "@nip", "526-104-08-28")
+            Try
+                Assert.True(Konfiguracja_RALSAZA.SprawdzWersjaDemoCzasowa(6, demo, False, wersja, c, "Test", dd, nr, lb, nip, True, "", "", ""))
+                Assert.False(demo)
+                Assert.Equal({"5261040828", "4711", "215"}, {nip, nr.ToString, wersja.ToString})
+
+                ' A licence for another NIP: refused as without one.
+                demo = True : nip = "111-111-11-11"
+                ustaw("_NIP", "5210009999")
+                Assert.False(Konfiguracja_RALSAZA.SprawdzWersjaDemoCzasowa(6, demo, False, wersja, c, "Test", dd, nr, lb, nip, True, "", "", ""))
+                Assert.True(demo)
+                Assert.Equal("111-111-11-11", nip)
+            Finally
+                Wykonaj(c, "UPDATE adr__Ewid SET adr_NIP = @nip WHERE adr_TypAdresu = 8", "@nip", "111-11-11-111")
+                RALSAZALicense.Aktualna = poprzednia
             End Try
         End Using
     End Sub

@@ -59,7 +59,7 @@ Partial Public Class Form1
             For Each rowGP In DtPozycje.Rows
                 ' In demo mode only the first two items of each invoice are added. The flag skips
                 ' the VAT total correction and triggers the warning after saving.
-                If demo = True Then
+                If demo = True AndAlso rowGP("ob_doid") = doid Then
                     If fakt_poz > 2 Then
                         error_flag_inner = True
                         Exit For
