@@ -25,6 +25,11 @@ Public Class WspolneTests
         End Using
     End Sub
 
+    ''' <summary>Gives the database's entity (address type 8) another NIP.</summary>
+    Private Shared Sub UstawNipPodmiotu(c As SqlConnection, nip As String)
+        Wykonaj(c, "UPDATE adr__Ewid SET adr_NIP = @nip WHERE adr_TypAdresu = 8", "@nip", nip)
+    End Sub
+
     <Fact>
     Public Sub QuotingAndDateParsing()
         Assert.Equal("N'O''Brien'", Wspolne_RALSAZA.str2sqlQuot("O'Brien", False))
@@ -138,13 +143,13 @@ Public Class WspolneTests
             Assert.Equal(dataDemo, dd)
 
             lb.Visible = False
-            Wykonaj(c, "UPDATE adr__Ewid SET adr_NIP = @nip WHERE adr_TypAdresu = 8", "@nip", "521-000-99-99")
+            UstawNipPodmiotu(c, "521-000-99-99")
             Try
                 Assert.False(Konfiguracja_RALSAZA.SprawdzWersjaDemoCzasowa(6, demo, False, wersja, c, "Test", dd, nr, lb, nip, True, "", "", ""))
                 Assert.False(lb.Visible)
                 Assert.True(demo)
             Finally
-                Wykonaj(c, "UPDATE adr__Ewid SET adr_NIP = @nip WHERE adr_TypAdresu = 8", "@nip", "111-11-11-111")
+                UstawNipPodmiotu(c, "111-11-11-111")
             End Try
         End Using
     End Sub
@@ -158,7 +163,7 @@ Public Class WspolneTests
         ustaw("_Odczytana", True) : ustaw("_Blad", "") : ustaw("_NIP", "5261040828") : ustaw("_Numer", 4711) : ustaw("_WersjaUprawnien", 215)
         Using c = Polacz(), lb As New Label With {.Visible = False}
             Dim demo = True, wersja = 999, dd = New Date(2016, 6, 15), nr = 0, nip = "111-111-11-11"
-            Wykonaj(c, "UPDATE adr__Ewid SET adr_NIP = @nip WHERE adr_TypAdresu = 8", "@nip", "526-104-08-28")
+            UstawNipPodmiotu(c, "526-104-08-28")
             Try
                 Assert.True(Konfiguracja_RALSAZA.SprawdzWersjaDemoCzasowa(6, demo, False, wersja, c, "Test", dd, nr, lb, nip, True, "", "", ""))
                 Assert.False(demo)
@@ -171,7 +176,7 @@ Public Class WspolneTests
                 Assert.True(demo)
                 Assert.Equal("111-111-11-11", nip)
             Finally
-                Wykonaj(c, "UPDATE adr__Ewid SET adr_NIP = @nip WHERE adr_TypAdresu = 8", "@nip", "111-11-11-111")
+                UstawNipPodmiotu(c, "111-11-11-111")
                 RALSAZALicense.Aktualna = poprzednia
             End Try
         End Using

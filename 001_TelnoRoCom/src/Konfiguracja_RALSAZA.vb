@@ -84,16 +84,16 @@ Public Class Konfiguracja_RALSAZA
     ''' the DEMO one: demo is cleared and okNip, Licencja_Numer and WersjaUprawnien are taken from the
     ''' licence, without a message. A demo run up to DemoData goes on with the trial message (KomAktywacja
     ''' the first time in this database, recorded as configuration 0, then KomTestowa). After DemoData
-    ''' only the DEMO entity (NIP 111-11-11-111) goes on, with lb_werDemo shown; any other entity is refused with KomDemo.
-    ''' DemoData is never changed here. The templates' &lt;RegProj&gt;, &lt;DemoData&gt;, &lt;cr&gt;
-    ''' (line break), &lt;c&gt; and &lt;b&gt; (dropped) are filled in; BezKomunikatu shows no message.
+    ''' only the DEMO entity (NIP 111-11-11-111) goes on, with lb_werDemo shown; any other entity is
+    ''' refused with KomDemo. DemoData is never changed here. The templates' &lt;RegProj&gt;, &lt;DemoData&gt;,
+    ''' &lt;cr&gt; (line break), &lt;c&gt; and &lt;b&gt; (dropped) are filled in; BezKomunikatu shows no message.
     ''' </summary>
     Public Shared Function SprawdzWersjaDemoCzasowa(ByVal ProgramNumer As Byte, ByRef demo As Boolean, ByVal WersjaDoPisania As Boolean, ByRef WersjaUprawnien As Integer,
             ByVal mycon As SqlConnection, ByVal RegProj As String, ByRef DemoData As Date, ByRef Licencja_Numer As Integer, ByVal lb_werDemo As Label, ByRef okNip As String,
             ByVal BezKomunikatu As Boolean, ByVal KomAktywacja As String, ByVal KomTestowa As String, ByVal KomDemo As String) As Boolean
         If Not demo Then Return True
         Dim lic = RALSAZALicense.Aktualna
-        If lic IsNot Nothing AndAlso lic.Odczytana AndAlso Not Wspolne_RALSAZA.SprawdzNip(mycon, NipDemo, False) AndAlso Wspolne_RALSAZA.SprawdzNip(mycon, lic.NIP, False) Then
+        If lic IsNot Nothing AndAlso lic.Odczytana AndAlso Wspolne_RALSAZA.SprawdzNip(mycon, lic.NIP, False) AndAlso Not Wspolne_RALSAZA.SprawdzNip(mycon, NipDemo, False) Then
             demo = False
             okNip = lic.NIP
             Licencja_Numer = lic.Numer
