@@ -2,6 +2,23 @@ Imports System.Reflection
 Imports System.Runtime.ExceptionServices
 Imports System.Threading
 Imports System.Windows.Forms
+Imports Xunit.Abstractions
+
+<Assembly: Xunit.TestFramework("Tests.RamaTestow", "Tests")>
+
+''' <summary>
+''' xunit's own framework, with the UI thread started before any test: under Mono the first control made
+''' fixes, for the whole run, the thread that WinForms' synchronization context posts to, and compiling a
+''' test that names Form1's shared fields makes Form1's controls on the test thread.
+''' </summary>
+Public Class RamaTestow
+    Inherits Xunit.Sdk.XunitTestFramework
+
+    Sub New(komunikaty As IMessageSink)
+        MyBase.New(komunikaty)
+        Program.NaUI(Sub() Return)
+    End Sub
+End Class
 
 ''' <summary>
 ''' Runs the program's forms the way it runs them: on one UI thread with a message loop, where the

@@ -30,16 +30,6 @@ Public Class WspolneTests
         Wykonaj(c, "UPDATE adr__Ewid SET adr_NIP = @nip WHERE adr_TypAdresu = 8", "@nip", nip)
     End Sub
 
-    ''' <summary>
-    ''' A hidden label made on the UI thread: under Mono the first control made anywhere fixes, for the whole
-    ''' run, the thread that WinForms' synchronization context posts to (the version notice waits on it).
-    ''' </summary>
-    Private Shared Function Etykieta() As Label
-        Dim lb As Label = Nothing
-        NaUI(Sub() lb = New Label With {.Visible = False})
-        Return lb
-    End Function
-
     <Fact>
     Public Sub QuotingAndDateParsing()
         Assert.Equal("N'O''Brien'", Wspolne_RALSAZA.str2sqlQuot("O'Brien", False))
@@ -145,7 +135,7 @@ Public Class WspolneTests
     <Fact>
     Public Sub TrialPastItsDateGoesOnOnlyForTheDemoEntity()
         Dim dataDemo = New Date(2016, 6, 15)
-        Using c = Polacz(), lb = Etykieta()
+        Using c = Polacz(), lb As New Label With {.Visible = False}
             Dim demo = True, wersja = 999, dd = dataDemo, nr = 0, nip = "111-11-11-111"
             Assert.True(Konfiguracja_RALSAZA.SprawdzWersjaDemoCzasowa(6, demo, False, wersja, c, "Test", dd, nr, lb, nip, True, "", "", ""))
             Assert.True(lb.Visible)
@@ -171,7 +161,7 @@ Public Class WspolneTests
         Dim ustaw = Sub(pole As String, wartosc As Object) GetType(RALSAZALicense).GetField(pole, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(lic, wartosc)
         ' The state of a signed licence as ReadLicense leaves it; no key and no file.
         ustaw("_Odczytana", True) : ustaw("_Blad", "") : ustaw("_NIP", "5261040828") : ustaw("_Numer", 4711) : ustaw("_WersjaUprawnien", 215)
-        Using c = Polacz(), lb = Etykieta()
+        Using c = Polacz(), lb As New Label With {.Visible = False}
             Dim demo = True, wersja = 999, dd = New Date(2016, 6, 15), nr = 0, nip = "111-111-11-11"
             UstawNipPodmiotu(c, "526-104-08-28")
             Try
