@@ -41,10 +41,11 @@ Public Class DeszyfrujSzyfrujTests
         Dim dir = TempDir()
         Dim trc = MakeTrc(dir, "skrypty.sql", String.Join(vbCrLf, {
             "**** BEGIN: PIERWSZA", "linia 1", "linia 2", "**** END: PIERWSZA",
-            "**** BEGIN: SKRYPT", "CREATE TABLE a (x int)", "GO", "DROP TABLE b", "**** END: SKRYPT", ""}))
+            "**** BEGIN: SKRYPT", "CREATE TABLE a (x int)", "GO", "SELECT x AS CATEGORY FROM a", "GO", "DROP TABLE b", "**** END: SKRYPT", ""}))
         Dim d = New Deszyfruj_Szyfruj(trc, Program)
         Assert.Equal("linia 1" & vbCrLf & "linia 2" & vbCrLf, d.CzytajSekcjeDanych("PIERWSZA"))
-        Assert.Equal({"CREATE TABLE a (x int)", "DROP TABLE b"}, d.CzytajSkryptSQL("SKRYPT"))
+        ' Only a line of its own "GO" ends a batch, not the letters inside a word.
+        Assert.Equal({"CREATE TABLE a (x int)", "SELECT x AS CATEGORY FROM a", "DROP TABLE b"}, d.CzytajSkryptSQL("SKRYPT"))
     End Sub
 
     <Fact>
@@ -82,5 +83,14 @@ Public Class DeszyfrujSzyfrujTests
         Assert.Equal("stary", File.ReadAllText(Path.Combine(dir, "a.txt")))
         Assert.Equal(CShort(ERR_nr.NO_ERR), d.Deszyfruj(True))
         Assert.Equal("tekst", File.ReadAllText(Path.Combine(dir, "a.txt")))
+        ' A plain file has no program number.
+        Assert.Equal(-1S, New Deszyfruj_Szyfruj(Path.Combine(dir, "a.txt"), Program).FileProgramNumer)
+        ' A file another program holds open is an I/O error, both to compress and to read.
+        d = New Deszyfruj_Szyfruj(trc, Program)
+        Using New FileStream(trc, FileMode.Open, FileAccess.Read, FileShare.None)
+            Assert.Equal(CShort(ERR_nr.COMPRESS_IO_REASON), New Deszyfruj_Szyfruj().Szyfruj(trc, Program))
+            Assert.Equal("", d.CzytajSekcjeDanych("X"))
+            Assert.Equal(CShort(ERR_nr.COMPRESS_IO_REASON), d.BladNr)
+        End Using
     End Sub
 End Class

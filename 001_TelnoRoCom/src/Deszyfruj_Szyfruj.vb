@@ -63,7 +63,7 @@ Public Class Deszyfruj_Szyfruj
             PProgramNr = value
         End Set
     End Property
-    ReadOnly Property FileProgramNumer() As Byte
+    ReadOnly Property FileProgramNumer() As Int16
         Get
             Return PFileProgramNr
         End Get
@@ -100,7 +100,7 @@ Public Class Deszyfruj_Szyfruj
                 buf_len = FSi.Read(buf, 0, 4)
                 FSi.Close()
             Catch ex As Exception
-                FSi.Close()
+                FSi?.Close()
                 Return False
             End Try
             If buf_len = 4 And buf(0) = AscW("÷") And buf(1) = Asc("T") And buf(2) = Asc("R") Then
@@ -186,8 +186,8 @@ Public Class Deszyfruj_Szyfruj
             PBlad = ERR_nr.COMPRESS_IO_REASON
             'ZAKONCZ - CLOSE STREAM/FILES 
             Try
-                dFS_Compress.Close()
-                FS_Compress.Close()
+                dFS_Compress?.Close()
+                FS_Compress?.Close()
                 FS_Decompress.Close()
             Catch ex2 As Exception
 
@@ -266,8 +266,8 @@ Public Class Deszyfruj_Szyfruj
         Catch ex As Exception
             PBlad = ERR_nr.COMPRESS_IO_REASON
             Try
-                FS_Compress.Close()
-                dFS_Compress.Close()
+                FS_Compress?.Close()
+                dFS_Compress?.Close()
                 FS_Decompress.Close()
             Catch ex3 As Exception
             End Try
@@ -303,6 +303,8 @@ Public Class Deszyfruj_Szyfruj
 
         'sa poprawne sprawdzenia -> mozna rozkompresowac
         Try
+            PDecompress?.Close()
+            PCompressFile?.Close()
             PCompressFile = fi.OpenRead()
             buf_len = PCompressFile.Read(buf, 0, 4)
             If buf_len < 4 Then
@@ -314,7 +316,7 @@ Public Class Deszyfruj_Szyfruj
             PEof = False
         Catch ex As Exception
 
-            PCompressFile.Close()
+            PCompressFile?.Close()
             PBlad = ERR_nr.COMPRESS_IO_REASON
             Return ERR_nr.COMPRESS_IO_REASON
         End Try
@@ -446,7 +448,7 @@ Public Class Deszyfruj_Szyfruj
         Dim temptablica() As String
         Dim a As Int32
         'Jest to skrypt SQLowy: Dzialanie = 1
-        tempstring = tempstring.Replace("GO", Chr(245))
+        tempstring = Text.RegularExpressions.Regex.Replace(tempstring, "^[ \t]*GO[ \t]*\r?$", Chr(245), Text.RegularExpressions.RegexOptions.Multiline)
 
         temptablica = tempstring.Split(Chr(245))
         For a = 0 To temptablica.Length - 1
