@@ -114,7 +114,11 @@ Public Class ImportTests
                  Form1.DtImport.Rows.Add("R/1", #3/10/2025#, "AC-SSD1T", Nothing, "SSD", "5901234001113", 1.5D, 3, 23D, 24, #1/1/1990#, -1D, -1D, -1D)
                  Form1.DtImport.Rows.Add("R/1", #3/10/2025#, "AC-SSD500", Nothing, "SSD", "5901234002226", 10D, 1, 0D, 24, #1/1/1990#, -1D, -1D, -1D)
                  Form1.DtImport.Rows.Add("R/2", #3/10/2025#, "AC-SSD500", Nothing, "SSD", "5901234002226", 100D, 1, 8D, 24, #1/1/1990#, 90D, 20.7D, 110.7D)
+                 ' A last line that is skipped (no code, no totals) leaves the last invoice its own totals.
+                 Form1.DtImport.Rows.Add("R/2", #3/10/2025#, Nothing, Nothing, "SSD", Nothing, 100D, 1, 8D, 24, #1/1/1990#, Nothing, Nothing, Nothing)
                  Assert.True(CBool(Wywolaj(f, "przetworz_import", "ACTION")))
+                 ' Each invoice, the last one too, counts its items.
+                 Assert.Equal({2, 1}, Form1.DtDokumenty.Rows.Cast(Of DataRow).Select(Function(d) CInt(d!do_lpoz)))
              End Sub)
         ' Unit VAT 0.345 rounds half away from zero; line VAT is rounded from the line net (1.035), not 3 × 0.35;
         ' a zero rate stays zero, any other takes the product's; an invoice without totals in the file sums its items,
@@ -123,6 +127,40 @@ Public Class ImportTests
                       "  SSD-1TB 3x1.50+0.35=1.85 23% 4.50+1.04=5.54", "  SSD-500 1x10.00+0.00=10.00 0% 10.00+0.00=10.00",
                       "R/2 ACTION 2025-03-10 2025-03-24 przelew 90.00 20.70 110.70",
                       "  SSD-500 1x100.00+23.00=123.00 23% 100.00+23.00=123.00", "3 items"}, Wiersze())
+    End Sub
+
+    <Fact>
+    Public Sub UnreadableFilesAreReportedAndReleased()
+        Dim f = Przygotuj()
+        Dim katalog = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "bledne")).FullName
+        ' An empty MX Solution text: the structure error.
+        Dim pusty = Path.Combine(katalog, "pusty.txt")
+        File.WriteAllText(pusty, "")
+        NaUI(Sub() Assert.False(CBool(Wywolaj(f, "import_max", pusty, Pole(f, "lnmax"), Pole(f, "lnmax2")))))
+        Assert.Equal({"Błędna struktura pliku do importu..."}, Komunikaty)
+        ' A TORSALIN line with a date that cannot be read: the error is shown and the file is free again.
+        Dim cp1250 = Encoding.GetEncoding(1250)
+        Dim zla = Path.Combine(katalog, "torsalin.csv")
+        File.WriteAllLines(zla, File.ReadAllLines(Path.Combine(Dane, "torsalin.csv"), cp1250).Select(Function(l) l.Replace("2025-03-11;FV", "11 marca;FV")), cp1250)
+        Komunikaty.Clear()
+        Importuj(f, zla)
+        Assert.StartsWith("Błąd oczytu danych z pliku", Assert.Single(Komunikaty))
+        Using New FileStream(zla, FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CsvFieldsAndSortedTable()
+        Dim f = Przygotuj()
+        ' Quoted and plain fields mixed; the last field ends the line.
+        Assert.Equal({"FV/1", "2025-03-10", "Kabel, 2 m", "5"}, DirectCast(Wywolaj(f, "getFileds", """FV/1"",2025-03-10,""Kabel, 2 m"",5"), String()))
+        Assert.Equal({"a", "", "b"}, DirectCast(Wywolaj(f, "getFileds", """a"",,""b"""), String()))
+        Dim t As New DataTable
+        t.Columns.Add("x", GetType(Integer))
+        For Each x In {2, 3, 1}
+            t.Rows.Add(x)
+        Next
+        Assert.Equal({3, 2, 1}, f.SortTable(t, "x DESC").Rows.Cast(Of DataRow).Select(Function(r) CInt(r!x)))
     End Sub
 
     <Fact>

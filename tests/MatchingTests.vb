@@ -153,6 +153,30 @@ Public Class MatchingTests
                                                    End If
                                                End Sub))
         Assert.Equal(2, okna.Count)
+        ' OK before a product is chosen is refused; Enter on the list's last row, where the grid does not
+        ' move down, chooses that row.
+        Dim ostatni As String = Nothing
+        Dim wynik = Znajdz(Unikalny("MT-L"), "", Sub(o)
+                                                     If TypeOf o Is fm_ListaTw Then
+                                                         Dim l = DirectCast(o, fm_ListaTw)
+                                                         Dim w = l.dgvF2Dane.Rows(l.dgvF2Dane.Rows.Count - 1)
+                                                         ostatni = w.Cells("tw_symbol").Value.ToString
+                                                         l.dgvF2Dane.CurrentCell = w.Cells("tw_symbol")
+                                                         ' The key's steps in the grid: its preview, the grid's own handling of it, then its character.
+                                                         Wywolaj(l.dgvF2Dane, "OnPreviewKeyDown", New PreviewKeyDownEventArgs(Keys.Enter))
+                                                         Wywolaj(l.dgvF2Dane, "ProcessDataGridViewKey", New KeyEventArgs(Keys.Enter))
+                                                         Wywolaj(l.dgvF2Dane, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+                                                     ElseIf TypeOf o Is fm_DobierzTtowarInstynkt Then
+                                                         Dim d = DirectCast(o, fm_DobierzTtowarInstynkt)
+                                                         d.sb_temp.Checked = True
+                                                         d.bt_OK.PerformClick()
+                                                         Assert.Equal({"Brak towaru o tym kodzie"}, Komunikaty)
+                                                         Assert.True(d.Visible)
+                                                         Wywolaj(d, "sb_symbol_keydown", d.sb_symbol, New KeyEventArgs(Keys.F2))
+                                                         d.bt_OK.PerformClick()
+                                                     End If
+                                                 End Sub)
+        Assert.Equal(ostatni, wynik)
         Ustaw(wybor:=1)
         Try
             Assert.Equal("HDMI-2M", Znajdz(kod, "", Sub(o)
@@ -186,8 +210,22 @@ Public Class MatchingTests
                                                       If TypeOf o Is fm_NowyTowar Then
                                                           Dim n = DirectCast(o, fm_NowyTowar)
                                                           Assert.Equal("Nowy towar dostawcy", n.tx_nazwa.Text)
+                                                          ' No rate chosen: refused.
                                                           n.tx_symbol.Text = symbol
+                                                          n.cmb_Vat.SelectedIndex = -1
+                                                          n.bt_ok.PerformClick()
+                                                          Assert.Equal({"Nie są uzupełnione wszystkie pola prawidłowo!!"}, Komunikaty)
+                                                          ' A symbol Subiekt holds, not yet in the program's list: Subiekt refuses it and nothing is added.
+                                                          Dim inny = CInt(Wartosc("SELECT MAX(tw_Id) FROM tw__Towar")) + 1000
+                                                          Wartosc("INSERT INTO tw__Towar (tw_Id, tw_Rodzaj, tw_Symbol, tw_Nazwa) VALUES (@p0, 1, @p1, 'Inny')", inny, symbol & "Z")
+                                                          n.tx_symbol.Text = symbol & "Z"
                                                           n.cmb_Vat.SelectedIndex = n.cmb_Vat.Items.IndexOf("23")
+                                                          n.bt_ok.PerformClick()
+                                                          Wartosc("DELETE FROM tw__Towar WHERE tw_Id=@p0", inny)
+                                                          Assert.True(n.Visible)
+                                                          Assert.Null(Form1.TowaryFind(symbol & "Z"))
+                                                          Assert.Equal("", Form1.wn_towar)
+                                                          n.tx_symbol.Text = symbol
                                                           n.bt_ok.PerformClick()
                                                       Else
                                                           Dim d = DirectCast(o, fm_DobierzTtowarInstynkt)

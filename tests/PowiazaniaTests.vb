@@ -9,7 +9,8 @@ Public Class PowiazaniaTests
     <Fact>
     Public Sub EdycjaPowiazanDodajeTowarIUsuwaPowiazania()
         Dim f = Uruchom()
-        Dim symbol = "PW-" & (Date.Now.Ticks Mod 1000000).ToString
+        ' A symbol sorting first, so that the new product is the grid's first row.
+        Dim symbol = "0PW-" & (Date.Now.Ticks Mod 1000000).ToString
         Dim id As Integer, towarow, powiazan As Integer, kody As New List(Of String)
         Dim blad As ExceptionDispatchInfo = Nothing
         Dialog = Sub(okno)
@@ -31,6 +32,7 @@ Public Class PowiazaniaTests
                                            ' Two supplier codes mapped to it the way the matching saves them, then the list reloaded.
                                            Assert.True(f.dodaj_powiazanie_kodow_zewn(symbol & "-A", symbol, "Kod A", ""))
                                            Assert.True(f.dodaj_powiazanie_kodow_zewn(symbol & "-B", symbol, "Kod B", ""))
+                                           Wartosc("UPDATE tw__Towar SET tw_Opis=NULL WHERE tw_Id=@p0", id) ' saved with no description
                                            Wywolaj(p.lk_Odswiez, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(p.lk_Odswiez.Links(0)))
                                            powiazan = kh.Rows.Count
                                            ' One mapping: "No" keeps it, "Yes" deletes it.
@@ -40,6 +42,10 @@ Public Class PowiazaniaTests
                                            Odpowiedzi.Enqueue(DialogResult.Yes)
                                            p.bt_usun_pw.PerformClick()
                                            kody.AddRange(kh.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells("twdp_symbol_kh").Value.ToString()))
+                                           ' Typing to search the description column, where the product's is empty.
+                                           tw.Sort(tw.Columns("tw_opis"), System.ComponentModel.ListSortDirection.Ascending)
+                                           Wywolaj(p, "towary_keypress", tw, New KeyPressEventArgs("Q"c))
+                                           tw.CurrentCell = tw.Rows.Cast(Of DataGridViewRow)().First(Function(r) CInt(r.Cells("tw_id").Value) = id).Cells("tw_Symbol")
                                            ' The product with all its mappings.
                                            Odpowiedzi.Enqueue(DialogResult.Yes)
                                            p.bt_usun.PerformClick()

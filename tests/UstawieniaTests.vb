@@ -50,7 +50,11 @@ Public Class UstawieniaTests
             Assert.Equal("ALSO", Wartosc("Yamo_Symbol"))
             Assert.NotEqual("Tajne#Haslo 7", Wartosc("DorroTor_Passwd"))
             Form1.Torsalin_password = ""
-            NaUI(Sub() Konfig.ReadConfigKey(0))
+            ' Reading the file at start, and the start's check that it exists, report success.
+            NaUI(Sub()
+                     Assert.True(Konfig.ReadConfigKey(0))
+                     Assert.True(Konfig.init_xml())
+                 End Sub)
             Assert.Equal("Tajne#Haslo 7", Form1.Torsalin_password)
 
             ' Cancel leaves the program's values and the file as they were.

@@ -99,8 +99,8 @@ Public Class WebImportTests
         Assert.Equal("TORSALIN", d(0)("do_fikod"))
         Assert.Equal({Date.Today.AddDays(-12), Date.Today.AddDays(2)}, {CDate(d(0)("do_DataWyst")), CDate(d(0)("do_TerminPl"))})
         Assert.Equal(757D, CDec(d(0)("do_WartNetto")))
-        ' The gross amount is the invoice's balance: FS000103 is paid in part.
-        Assert.Equal(255.47D, CDec(d(1)("do_WartBrutto")))
+        ' The gross amount is the invoice's own, though FS000103 is paid in part.
+        Assert.Equal(355.47D, CDec(d(1)("do_WartBrutto")))
         Assert.Equal({$"{d(0)("do_id")} TUSZ-CZ 2 289.00", $"{d(0)("do_id")} USB-64 10 17.90", $"{d(1)("do_id")} TUSZ-CZ 1 289.00"}, Pozycje())
     End Sub
 

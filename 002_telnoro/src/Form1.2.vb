@@ -482,7 +482,7 @@ Partial Public Class Form1
                 End If
             End If
             'dane towarow
-            lb = ReloadTowary()
+            lb = ReloadTowary() And lb
         End If
 
         If co = 0 Or co = 4 Then

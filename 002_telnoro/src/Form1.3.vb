@@ -233,7 +233,8 @@ Partial Public Class Form1
                                 ' the first two lines are read, to recognise the supplier.
                                 Plik = New IO.StreamReader(fpath, System.Text.Encoding.GetEncoding(1250))
                                 ' In an empty file ReadLine returns Nothing and Trim throws. The
-                                ' outer Catch reports this and the loop goes on to the next file.
+                                ' outer Catch closes the file, reports this and the loop goes on
+                                ' to the next file.
                                 p1 = Plik.ReadLine.Trim
                                 ' A file that holds only the header line gets empty p1 and p2, so
                                 ' no format matches it. It then also gets the structure error
@@ -468,6 +469,7 @@ Partial Public Class Form1
                             ' first gives Int(33.33) = 33.
                             pgBar.Value = Int(licz / Dialog_Otworz.FileNames.Count * 100)
                         Catch ex As Exception
+                            Plik?.Close()
                             blad("Błąd oczytu danych z pliku", ex)
                         End Try
                     End If

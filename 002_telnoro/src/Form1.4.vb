@@ -523,8 +523,9 @@ Partial Public Class Form1
                         ' barcodes of all items and matches after trimming.
                         sqlSelect += "WHERE LTRIM (RTRIM (kk_Kod))=" + str2sqlQuot(sEan, False)
                         ' If any item already holds this EAN, it is not added, and the user sees
-                        ' which items hold it.
-                        If sql_Select(Myconn.SqlConn, True, dtKod, sqlSelect, "Błąd sprawdzania wykorzystania kodu EAN", Nothing, 1500, Nothing) AndAlso dtKod.Rows.Count > 0 Then
+                        ' which items hold it. If the check fails, it is not added either.
+                        Dim sprawdzono As Boolean = sql_Select(Myconn.SqlConn, True, dtKod, sqlSelect, "Błąd sprawdzania wykorzystania kodu EAN", Nothing, 1500, Nothing)
+                        If sprawdzono AndAlso dtKod.Rows.Count > 0 Then
                             'nie dodaj EAN-a
                             sqlSelect = "Nie można dodać kodu kreskowego EAN: " + sEan + vbCrLf
                             sqlSelect += "do towaru: " + inp_subiekt.Nazwa + vbCrLf + "        (" + inp_subiekt.Symbol + ")" + vbCrLf + vbCrLf
@@ -533,7 +534,7 @@ Partial Public Class Form1
                                 sqlSelect += oRowKod.Item("tw_Nazwa") + vbCrLf + "        (" + oRowKod.Item("tw_symbol") + ")" + vbCrLf
                             Next
                             blad(sqlSelect, Nothing)
-                        Else
+                        ElseIf sprawdzono Then
                             'dodaj kod tylko jesli towar nie posiada podstawowego
                             If IsDBNull(inp_subiekt.KodyKreskowe.Podstawowy) OrElse inp_subiekt.KodyKreskowe.Podstawowy Is Nothing OrElse inp_subiekt.KodyKreskowe.Podstawowy.ToString.Length = 0 Then
                                 inp_subiekt.KodyKreskowe.Podstawowy = sEan

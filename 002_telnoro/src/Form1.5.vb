@@ -209,10 +209,11 @@ Partial Public Class Form1
         Next
 
         ' The loop only closes an invoice when the next one starts, so the last invoice is closed
-        ' here from the row the loop ended on.
-        RowFaktura.Item("do_WartNetto") = If((rowNaFakturze.Item("DT_NETTO") > 0), rowNaFakturze.Item("DT_NETTO"), WartNettoDoDok)
-        RowFaktura.Item("do_WartVAT") = If((rowNaFakturze.Item("DT_VAT") > 0), rowNaFakturze.Item("DT_VAT"), WartVatDoDok)
-        RowFaktura.Item("do_WartBrutto") = If((rowNaFakturze.Item("DT_BRUTTO") > 0), rowNaFakturze.Item("DT_BRUTTO"), WartBruttoDoDok)
+        ' here from its header row.
+        RowFaktura.Item("do_WartNetto") = If((RowTemp.Item("DT_NETTO") > 0), RowTemp.Item("DT_NETTO"), WartNettoDoDok)
+        RowFaktura.Item("do_WartVAT") = If((RowTemp.Item("DT_VAT") > 0), RowTemp.Item("DT_VAT"), WartVatDoDok)
+        RowFaktura.Item("do_WartBrutto") = If((RowTemp.Item("DT_BRUTTO") > 0), RowTemp.Item("DT_BRUTTO"), WartBruttoDoDok)
+        RowFaktura.Item("do_lpoz") = IlePozycjiNaFakturze
         DvFir.Dispose()
 
         genepp.Visible = True
@@ -433,7 +434,7 @@ Partial Public Class Form1
         Dim dziela As Byte
         czytaj = myStream.ReadLine
         ' The first line must contain both markers, or nothing is read.
-        If czytaj.Trim.Contains(lnpor.Trim) And czytaj.Trim.Contains(lnpor2.Trim) Then popr_struktura = True
+        If czytaj IsNot Nothing AndAlso czytaj.Trim.Contains(lnpor.Trim) AndAlso czytaj.Trim.Contains(lnpor2.Trim) Then popr_struktura = True
         If Not popr_struktura Then
             blad("Błędna struktura pliku do importu...", Nothing)
             myStream.Close()

@@ -40,8 +40,9 @@ Partial Public Class Form1
 
         End Try
 
+        Dim m1 As System.IO.StreamReader = Nothing
         Try
-            Dim m1 As New System.IO.StreamReader(plik, System.Text.Encoding.GetEncoding(1250))
+            m1 = New System.IO.StreamReader(plik, System.Text.Encoding.GetEncoding(1250))
 
             ln = m1.ReadLine
             ' A header matching a Win form means the file is reopened from its start as UTF-8. The
@@ -182,6 +183,7 @@ Partial Public Class Form1
             Return True
 
         Catch ex As Exception
+            m1?.Close()
             blad("Błąd importu danych z Action", ex)
             Return False
 
@@ -231,10 +233,10 @@ Partial Public Class Form1
         Dim addChar As Boolean = True
 
 
-        While currentPos < ln.Length - 1
+        While currentPos < ln.Length
 
             currentChar = ln.Chars(currentPos)
-            If currentPos = ln.Length Then
+            If currentPos = ln.Length - 1 Then
                 nextChar = Chr(252)
             Else
                 nextChar = ln.Chars(currentPos + 1)
@@ -268,6 +270,7 @@ Partial Public Class Form1
                     ' pass starts a new field.
                     If currentChar = Chr(34) AndAlso (CStr(nextChar) = "," Or nextChar = Chr(252)) Then
                         addChar = True
+                        inQuotes = False
                         currentPos += 1
                     End If
                 Else
@@ -295,6 +298,8 @@ next_char:
             currentPos += 1
 
         End While
+        ' The last field ends with the line, not with a comma.
+        If Not addChar Then tab(currentField) = cnt
         Return tab
 
     End Function
@@ -423,9 +428,14 @@ next_char:
                     Next
 
                     dr_imp_row = DtImport.NewRow
-                    ' DateValue throws on an unreadable date, and nothing in this function catches
-                    ' it.
-                    dr_imp_row("DT_FA") = DateValue(arr(1))
+                    ' DateValue throws on an unreadable date; the file is closed and the caller
+                    ' reports the error.
+                    Try
+                        dr_imp_row("DT_FA") = DateValue(arr(1))
+                    Catch ex As Exception
+                        m1.Close()
+                        Throw
+                    End Try
                     dr_imp_row("NR_FA") = Microsoft.VisualBasic.Left(arr(2).Trim, 20)
                     dr_imp_row("TWNAZWA") = Microsoft.VisualBasic.Left(arr(6).Trim, 70)
                     dr_imp_row("TWKOD") = Microsoft.VisualBasic.Left(arr(5).ToUpper.Trim, 20)
@@ -464,6 +474,7 @@ next_char:
 
             End While
 
+            m1.Close()
             ret_value = True
         Else
             blad("Błędna struktura pliku do importu...", Nothing)

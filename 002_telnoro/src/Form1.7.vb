@@ -446,7 +446,7 @@ Partial Public Class Form1
     ''' </summary>
     Function SortTable(ByVal dt As DataTable, ByVal sort As String) As DataTable
         Dim rows = dt.Select("", sort)
-        Dim sortedTable As New DataTable
+        Dim sortedTable As DataTable = dt.Clone()
         For Each row As DataRow In rows
             sortedTable.ImportRow(row)
         Next

@@ -198,6 +198,8 @@ Partial Public Class Form1
                 ' it as it was.
                 DtFs_web.Clear()
             Catch ex As Exception
+                info_stop()
+                client.Abort()
                 blad("Błąd pobrania danych faktur", ex)
                 Return
             End Try
@@ -370,7 +372,7 @@ Partial Public Class Form1
                         dt_Fak("DT_PLA") = F_row.TerminPłatności
                         dt_Fak("DT_NETTO") = F_row.Netto
                         dt_Fak("DT_VAT") = F_row.VAT
-                        dt_Fak("DT_BRUTTO") = F_row.SaldoFaktury
+                        dt_Fak("DT_BRUTTO") = F_row.Brutto
 
                         DtImport.Rows.Add(dt_Fak)
 
@@ -462,7 +464,7 @@ koniec:
 
     Private Sub bt_max_Click(sender As Object, e As EventArgs) Handles bt_max.Click
         If String.IsNullOrEmpty(max_symbol) Then
-            TipShowUni(bt_faktura_z_pliku, ToolTip1, "Nie ustawione parametry symbolu firmy MX Solution", True, 1.5D)
+            TipShowUni(bt_max, ToolTip1, "Nie ustawione parametry symbolu firmy MX Solution", True, 1.5D)
             Return
         End If
 

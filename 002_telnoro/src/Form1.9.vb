@@ -96,6 +96,8 @@ Partial Public Class Form1
             If filtrowane Then filtrowane = Wspolne_RALSAZA.FindDataXmlAttributeType(objXmlNode_inv, "number", Fs_nr_orygin)
             If filtrowane Then filtrowane = Wspolne_RALSAZA.FindDataXmlAttributeType(objXmlNode_inv, "netValue", FS_wartosc_NETTO)
             If filtrowane Then filtrowane = Wspolne_RALSAZA.FindDataXmlAttributeType(objXmlNode_inv, "grossValue", FS_wartosc_BRUTTO)
+            ' An invoice with an attribute missing or unreadable is left out of the list.
+            If Not filtrowane Then GoTo lblInvCont
             dr = Me.DtFs_web.NewRow
             ' fa_id is the invoice's position in the service's list.
             dr.Item("fa_id") = FS_idx
@@ -180,7 +182,7 @@ lblInvCont:
         For Each rowti As DataRow In Me.DtFs_web.Rows
             If rowti.Item("fa_wybr") Then
                 ' zapisanie pliku do plików PDF
-                If filtrowane Then Me.DownloadPDFmax(rowti.Item("fa_NrOryg"), rowti.Item("fa_dataWyst"))
+                Me.DownloadPDFmax(rowti.Item("fa_NrOryg"), rowti.Item("fa_dataWyst"))
                 Try
                     Dim webClient As New WebClient
                     ' The same base address serves the XML here and the PDF under /pdf.

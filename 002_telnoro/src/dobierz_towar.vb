@@ -133,13 +133,14 @@ Public Class dobierz_towar
   End Function
 
   Private Sub sb_symbol_enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles sb_symbol.Enter
-    ' This is reset on every entry, so only a Leave that directly follows an Enter keypress is
-    ' blocked.
+    ' This is reset on every entry and by the Leave it blocks, so only the first Leave after an
+    ' Enter keypress is blocked.
     zostan = False
   End Sub
 
   Private Sub sb_symbol_leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles sb_symbol.Leave
     If zostan Then
+      zostan = False
       sb_symbol.Focus()
     End If
   End Sub
@@ -275,7 +276,7 @@ Public Class dobierz_towar
     Dim c_cena As String = sb_cena.Text
     If e.KeyData = Keys.Enter Then
       If wpisz_dane_towaru(sb_symbol.Text) Then
-        If c_nazwa = sb_nazwa.Text And c_symbol = sb_symbol.Text And c_cena = sb_cena.Text Then
+        If c_nazwa = sb_nazwa.Text And c_symbol = sb_symbol.Text And c_cena.Trim.Replace(" ", "") = sb_cena.Text Then
           If zapisz_powiazanie() Then
             Me.Close()
             Return

@@ -115,7 +115,7 @@ Public Class dobierz_towar_instynkt
     End Function
 
     Private Sub bt_ok_Click(sender As Object, e As EventArgs) Handles bt_ok.Click
-        If wpisz_dane_towaru(sb_symbol.Text) Then
+        If sb_symbol.Text.Trim.Length > 0 AndAlso wpisz_dane_towaru(sb_symbol.Text) Then
             If zapisz_powiazanie() Then
                 Me.Close()
             End If
@@ -342,7 +342,7 @@ Public Class dobierz_towar_instynkt
             If k = 8 Then
                 If twkod.Length > 0 Then
                     If sb_symbol.SelectedText.Length > 0 Then
-                        twkod = sb_symbol.Text.Replace(sb_symbol.SelectedText, "")
+                        twkod = sb_symbol.Text.Remove(sb_symbol.SelectionStart, sb_symbol.SelectionLength)
                     Else
                         ' Backspace with no selection: drop the last character of the trimmed
                         ' text, e.g. "AB1" gives "AB".
@@ -365,6 +365,7 @@ Public Class dobierz_towar_instynkt
                     Form1.set_program_active(True)
                     towar.WyswietlInformatorOTowarze()
                     towar.Zamknij()
+                    Form1.set_program_active(False)
 
                     Me.Activate()
                     Me.BringToFront()
@@ -446,7 +447,7 @@ Public Class dobierz_towar_instynkt
         If e.KeyData = Keys.Enter Then
             If wpisz_dane_towaru(sb_symbol.Text) Then
                 If st_nazwa = sb_nazwa.Text And st_symbol = sb_symbol.Text And
-                   st_cena = sb_cena.Text Then
+                   st_cena.Trim.Replace(" ", "") = sb_cena.Text Then
                     If zapisz_powiazanie() Then
                         Me.Close()
                     End If

@@ -139,7 +139,7 @@ Public Class fm_DobierzTtowarInstynkt
     End Function
     Private Sub bt_ok_Click(sender As Object, e As EventArgs) Handles bt_OK.Click
         ' Re-reads the typed symbol so a hand-edited code is checked before the link is saved.
-        If wpisz_dane_towaru(sb_symbol.Text) Then
+        If sb_symbol.Text.Trim.Length > 0 AndAlso wpisz_dane_towaru(sb_symbol.Text) Then
             If zapisz_powiazanie() Then
                 Close()
             End If
@@ -315,7 +315,7 @@ Public Class fm_DobierzTtowarInstynkt
             If kodd = 8 Then
                 If (s1.Length > 0) Then
                     If sb_symbol.SelectedText.Length > 0 Then
-                        s1 = sb_symbol.Text.Replace(sb_symbol.SelectedText, "")
+                        s1 = sb_symbol.Text.Remove(sb_symbol.SelectionStart, sb_symbol.SelectionLength)
                     Else
                         s1 = Strings.Left(sb_symbol.Text.Trim, sb_symbol.Text.Trim.Trim.Length - 1)
                     End If
@@ -336,6 +336,7 @@ Public Class fm_DobierzTtowarInstynkt
                     Form1.set_program_active(True)
                     tw_towar.WyswietlInformatorOTowarze()
                     tw_towar.Zamknij()
+                    Form1.set_program_active(False)
                     Activate() : BringToFront() : TopMost = True : Application.DoEvents() : TopMost = False : Application.DoEvents()
                 Else
                     Wspolne_RALSAZA.TipShowUni(sb_symbol, "Nie ma towaru o takim kodzie", True, 1.5D)
@@ -408,7 +409,7 @@ Public Class fm_DobierzTtowarInstynkt
         Dim nazwa As String = sb_nazwa.Text, symbol As String = sb_symbol.Text, cena As String = sb_cena.Text
         If e.KeyData = Keys.Enter Then
             If wpisz_dane_towaru(sb_symbol.Text) Then
-                If nazwa = sb_nazwa.Text And symbol = sb_symbol.Text And cena = sb_cena.Text Then
+                If nazwa = sb_nazwa.Text And symbol = sb_symbol.Text And cena.Trim().Replace(" ", "") = sb_cena.Text Then
                     If zapisz_powiazanie() Then Me.Close()
                 End If
             Else

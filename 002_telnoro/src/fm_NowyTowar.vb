@@ -84,7 +84,7 @@ Public Class fm_NowyTowar
             nz = 0
         End Try
 
-        If tx_symbol.Text.Trim.Length > 0 And tx_nazwa.Text.Trim.Length > 0 And tx_jm.Text.Trim.Length > 0 And nz >= 0 Then
+        If tx_symbol.Text.Trim.Length > 0 And tx_nazwa.Text.Trim.Length > 0 And tx_jm.Text.Trim.Length > 0 And nz >= 0 And cmb_Vat.SelectedIndex >= 0 Then
             aa = 0
             ' Provisional id built from the highest existing tw_id. For ids 5, 12 and 7, aa
             ' becomes 13 and the row gets 14. After a successful save the id is replaced with the
@@ -134,8 +134,8 @@ Public Class fm_NowyTowar
             ' to 13.
             dRow1("tw_GrupaJpkVat") = cmb_jpk_gtu.SelectedIndex
 
+            Dim wtowar As InsERT.Towar = Nothing
             Try
-                Dim wtowar As InsERT.Towar
                 Select Case cmb_RodzajTowaru.SelectedIndex
                     Case 0
                         wtowar = Form1.oSGT.TowaryManager.DodajTowar
@@ -200,7 +200,11 @@ Public Class fm_NowyTowar
                 wtowar.Zamknij()
                 wtowar = Nothing
             Catch ex As Exception
+                wtowar?.Zamknij()
                 Form1.blad("Błąd dodania towaru o symbolu: " & tx_symbol.Text.Trim, ex)
+                ' Nothing was saved, so nothing is added or reported to the caller.
+                Form1.wn_towar = ""
+                Exit Sub
             End Try
             Form1.DtTowary.Rows.Add(dRow1)
             ' Reloads the symbol, name and stock list for the current warehouse so the new item

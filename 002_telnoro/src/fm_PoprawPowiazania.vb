@@ -102,6 +102,7 @@ Public Class fm_PoprawPowiazania
             TowarSgt?.Zamknij()
             Form1.set_program_active(False)
         Catch ex As Exception
+            Form1.set_program_active(False)
             Form1.blad("Błąd dodawnia towaru", ex)
         End Try
         ' czytanie danych
@@ -163,7 +164,7 @@ Public Class fm_PoprawPowiazania
 
             transakcja.Commit()
         Catch ex As Exception
-            transakcja.Rollback()
+            transakcja?.Rollback()
             Form1.blad("Błąd kasowania powiązania towarów.", ex)
         End Try
 
@@ -235,8 +236,8 @@ Public Class fm_PoprawPowiazania
 
             transakcja.Commit()
         Catch ex As Exception
-            transakcja.Rollback()
-            Form1.blad("Błąd kasowania powiązania towarów.", Nothing)
+            transakcja?.Rollback()
+            Form1.blad("Błąd kasowania powiązania towarów.", ex)
         End Try
         refersh()
     End Sub
@@ -288,6 +289,7 @@ Public Class fm_PoprawPowiazania
         Dim ret As Boolean = True
         ret = sql_Select(Form1.Myconn.SqlConn, ret, dt_towary, "SELECT tw_id, tw_Symbol, tw_Nazwa, tw_JednMiary, tw_opis, tw_DostSymbol, tw_PodstKodKresk FROM dbo.tw__Towar ORDER BY tw_Symbol", "Błąd odczytu danych towarów", Nothing, 1500, Nothing)
         ret = sql_Select(Form1.Myconn.SqlConn, ret, dt_powiazania, "SELECT * FROM dbo.ralsaza_twdp_dopasuj", "Błąd odczytu danych powiązań towarów", Nothing, 1500, Nothing)
+        If Not ret Then Return False
         ' Leaves the links grid as an empty table with the links' schema until a product row is
         ' entered.
         If ret Then
@@ -301,6 +303,8 @@ Public Class fm_PoprawPowiazania
 
         dgvTowary.DataSource = dt_towary
         dgvKodyImp.DataSource = dt_powtmp
+        ' The links grid is empty now, so the next RowEnter fills it even for the same product.
+        curid = -1
 
         dgvTowary.Columns("tw_id").Visible = False
 
@@ -428,7 +432,7 @@ Public Class fm_PoprawPowiazania
         For i = 0 To dgvTowary.Rows.Count - 1
             ' This is a case-insensitive prefix match. The first match in displayed order wins;
             ' e.g. buffer "AB" selects the first row whose value starts with "ab" or "AB".
-            If Strings.Left(dgvTowary.Rows(i).Cells(kolumna).Value, dl).ToUpper = curseek Then
+            If Strings.Left(Convert.ToString(dgvTowary.Rows(i).Cells(kolumna).Value), dl).ToUpper = curseek Then
                 dgvTowary.CurrentCell = dgvTowary(kolumna, i)
                 Exit For
             End If

@@ -17,7 +17,8 @@ Public Class fm_WybierzFakturyWeb
     End Sub
 
     Private Sub dgv_dok_DblClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles fs.CellMouseDoubleClick
-        If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then
+        ' In column index 1 the first click of the two has already toggled the row.
+        If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 AndAlso e.ColumnIndex <> 1 Then
             If Not IsDBNull(fs.Rows(e.RowIndex).Cells("fa_NrOryg").Value) Then
                 dgv_dok_UstawWybrane()
             End If

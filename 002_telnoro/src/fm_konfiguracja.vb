@@ -131,7 +131,7 @@ Public Class fm_konfiguracja
             Form1.PrzepisywanieSymbolu = (TwPrzepisywanieSymbolu <> 0)
             Form1.PrzepisywanieEAN = (TwPrzepisywanieEAN <> 0)
             Form1.TwMapujPoEAN = (TwMapujEAN <> 0)
-            Exit Function
+            Return True
         End If
 
         Dim konfigForm As New fm_konfiguracja
@@ -237,7 +237,7 @@ Public Class fm_konfiguracja
         Dim konfig As XmlDocument = New XmlDocument()
 
         init_val_xml()
-        Dim konfig_ok As Boolean
+        Dim konfig_ok As Boolean = True
 
         If Not File.Exists(xml_konfig_file) Then
             Dim node As XmlElement = DirectCast(konfig.AppendChild(konfig.CreateElement("TelnoRo")).AppendChild(konfig.CreateElement("Konfiguracja")), XmlElement)

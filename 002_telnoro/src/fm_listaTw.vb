@@ -86,9 +86,9 @@ Public Class fm_ListaTw
         End If
 
         If c = 13 Then 'wyb[or
-            ' Enter in the grid moves down a row before this KeyPress arrives, so step back one
-            ' row before reading the chosen index.
-            Form1.bd.MovePrevious()
+            ' Enter in the grid moves down a row before this KeyPress arrives, except on the last
+            ' row, so step back one row when it moved before reading the chosen index.
+            If dgvF2Dane.CurrentCell.RowIndex <> iRow Then Form1.bd.MovePrevious()
             iRow = dgvF2Dane.CurrentCell.RowIndex
             Form1.listatw_row = iRow : Form1.listatw_filtr = ch_NiezeroweStany.Checked
             Form1.listatw_esc = False
@@ -117,7 +117,7 @@ Public Class fm_ListaTw
                     ' If the filter cannot be built, the search text is dropped and nothing moves.
                     tx_find.Text = "" : auxtow.RowFilter = ""
                 End Try
-                If auxtow.Count > 0 Then
+                If auxtow.Count > 0 And tx_find.Text.Length > 0 Then
                     c = Form1.bd.Find("tw_id", auxtow(0)("tw_id"))
                     ' newRow tells the RowLeave handler that this move came from code, so the
                     ' search text is kept.
@@ -128,6 +128,11 @@ Public Class fm_ListaTw
         auxtow.Dispose()
     End Sub
 
+
+    Private Sub f2_dane_enter(sender As Object, e As PreviewKeyDownEventArgs) Handles dgvF2Dane.PreviewKeyDown
+        ' The row Enter is pressed on, before the grid moves from it.
+        If e.KeyCode = Keys.Enter Then iRow = dgvF2Dane.CurrentCell.RowIndex
+    End Sub
 
     Private Sub f2_dane_sort(sender As Object, e As EventArgs) Handles dgvF2Dane.Sorted
         tx_find.Text = ""
@@ -213,7 +218,8 @@ Public Class fm_ListaTw
         Dim Value As Integer
         Dim tOknoWidoczne As Boolean
 
-        If Form1.oSGT.TowaryManager.Istnieje(twId) Then
+        ' A key pressed while a card is open must not load another into the shared LoTw.
+        If LoTw Is Nothing AndAlso Form1.oSGT.TowaryManager.Istnieje(twId) Then
             Try
                 ' Remember whether the ERP window was visible, show it just long enough to
                 ' activate it and bring its process forward, then hide it again; the remembered

@@ -84,7 +84,7 @@ Public Class nowy_towar
         Catch ex As Exception
             zak = 0
         End Try
-        If tx_symbol.Text.Trim.Length > 0 And tx_nazwa.Text.Trim.Length > 0 And tx_jm.Text.Trim.Length > 0 And zak >= 0 Then
+        If tx_symbol.Text.Trim.Length > 0 And tx_nazwa.Text.Trim.Length > 0 And tx_jm.Text.Trim.Length > 0 And zak >= 0 And cmb_Vat.SelectedIndex >= 0 Then
 
             ' The largest tw_id in the local table; an empty table gives 1 after the increment.
             Dim im As Integer
@@ -134,8 +134,8 @@ Public Class nowy_towar
             ' the list.
             Row.Item("tw_GrupaJpkVat") = cmb_jpk_gtu.SelectedIndex
 
+            Dim tw As InsERT.Towar = Nothing
             Try
-                Dim tw As InsERT.Towar
                 tw = Form1.oSGT.TowaryManager.DodajTowar()
                 tw.Symbol = tx_symbol.Text.Trim
                 tw.Nazwa = tx_nazwa.Text.Trim
@@ -182,7 +182,11 @@ Public Class nowy_towar
 
                 tw.Zamknij()
             Catch ex As Exception
+                tw?.Zamknij()
                 Form1.blad("Błąd dodania towaru o symbolu: " & tx_symbol.Text.Trim, ex)
+                ' Nothing was saved, so nothing is added or reported to the caller.
+                Form1.wn_towar = ""
+                Exit Sub
             End Try
             Form1.DTTowary.Rows.Add(Row)
             ' Reloads the symbol, name and stock list for the configured warehouse, so the new
