@@ -250,6 +250,7 @@ Public Class dobierz_towar
 
           End If
         Catch ex As Exception
+          Form1.set_program_active(False)
           Form1.blad("Błąd wybrania towaru.", ex)
         End Try
         Try

@@ -379,6 +379,7 @@ Public Class dobierz_towar_instynkt
                     Application.DoEvents()
                 End If
             Catch ex As Exception
+                Form1.set_program_active(False)
             End Try
         End If
     End Sub

@@ -18,8 +18,8 @@ Public Class fm_DobierzTtowarInstynkt
             twkod = Form1.DodajNowyTowar(False, tx_NazwaTwZw.Text.Trim, tx_CenaTwZw.Text.Trim, tx_gw_init.Text.Trim, tx_SymbolTwZw.Text.Trim, sb_jpk_gtu.SelectedIndex, sb_mpp.CheckState, tx_EanTwZw.Text.Trim)
         Else
 
+            Dim nowy_Towar As InsERT.Towar = Nothing
             Try
-                Dim nowy_Towar As InsERT.Towar
                 nowy_Towar = Form1.oSGT.TowaryManager.DodajTowar
                 ' PoleGwarancji 0 to 7 selects Pole1 to Pole8 for the warranty text. A value
                 ' of 8 or more writes none of them.
@@ -83,6 +83,7 @@ Public Class fm_DobierzTtowarInstynkt
                 Activate() : BringToFront() : TopMost = True : Application.DoEvents() : TopMost = False : Application.DoEvents()
 
             Catch ex As Exception
+                nowy_Towar?.Zamknij()
                 Form1.blad("Błąd dodawania towaru.", ex)
                 twkod = ""
             End Try
@@ -342,6 +343,7 @@ Public Class fm_DobierzTtowarInstynkt
                     Wspolne_RALSAZA.TipShowUni(sb_symbol, "Nie ma towaru o takim kodzie", True, 1.5D)
                 End If
             Catch ex As Exception
+                Form1.set_program_active(False)
             End Try
         End If
 

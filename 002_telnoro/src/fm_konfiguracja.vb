@@ -332,6 +332,7 @@ Public Class fm_konfiguracja
             oKey = Registry.CurrentUser.OpenSubKey("Control Panel\\Desktop", True)
             oKey.SetValue("ForegroundFlashCount", 0)
             oKey.SetValue("ForegroundLockTimeout", 0)
+            oKey.Close()
         Catch ex As Exception
             wynik = False
         End Try
