@@ -14,12 +14,16 @@ for s in SqlServer WebServices; do
     bash stubs/$s/start.sh && started+=("$s")
   fi
 done
-stop_all() { for s in "${started[@]}"; do bash stubs/$s/stop.sh >/dev/null 2>&1; done; }
+stop_all() { for s in "${started[@]}"; do bash stubs/$s/stop.sh >/dev/null 2>&1; done; [ -n "${home:-}" ] && rm -rf "$home"; }
 trap stop_all EXIT
 
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 out=$(mktemp)
-xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests/bin/Debug/Tests.dll -parallel none -noshadow -noappdomain "$@" 2>&1 | tee "$out"
+# A home of its own, so no file-dialog folder or registry value left by an earlier run is read;
+# a run that hangs is stopped and counted as failed.
+home=$(mktemp -d)
+export HOME=$home
+xvfb-run -a -s "-screen 0 1280x1024x24" timeout -k 10 1200 mono "$runner" tests/bin/Debug/Tests.dll -parallel none -noshadow -noappdomain "$@" 2>&1 | tee "$out"
 line=$(grep -E "Tests? +Total:" "$out" | tail -1)
 total=$(echo "$line" | sed -E 's/.*Total: *([0-9]+).*/\1/')
 failed=$(echo "$line" | sed -E 's/.*Failed: *([0-9]+).*/\1/')
