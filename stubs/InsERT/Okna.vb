@@ -1,6 +1,7 @@
 ' Stand-in for the windows Subiekt GT's Sfera shows (namespace InsERT): a plain modal list to pick
-' goods or contractors from, and a plain product card. Both are shown modally on the calling thread
-' (the program calls them from background threads too). They look nothing like the ERP's own windows:
+' goods or contractors from, and a plain product card. Both are shown modally on the thread of the
+' program's windows: the program calls them from background threads too, and Mono's ShowDialog disables
+' every open window, which only that thread may touch. They look nothing like the ERP's own windows:
 ' no searching, sorting by column only, and the card has just the product's text fields and price.
 
 Namespace InsERT
@@ -9,6 +10,8 @@ Namespace InsERT
 
         ''' <summary>Shows the rows (first column the id) and gives the ids chosen with OK, in list order.</summary>
         Friend Function Wybierz(tytul As String, t As DataTable, multiSelekcja As Boolean) As List(Of Integer)
+            Dim okno = OknoInnegoWatku()
+            If okno IsNot Nothing Then Return DirectCast(okno.Invoke(New Func(Of List(Of Integer))(Function() Wybierz(tytul, t, multiSelekcja))), List(Of Integer))
             Using f As New Form With {.Text = tytul, .Width = 700, .Height = 500, .StartPosition = FormStartPosition.CenterScreen}
                 Dim g As New DataGridView With {.Dock = DockStyle.Fill, .ReadOnly = True, .MultiSelect = multiSelekcja, .AllowUserToAddRows = False,
                     .SelectionMode = DataGridViewSelectionMode.FullRowSelect, .AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill, .DataSource = t}
@@ -26,6 +29,11 @@ Namespace InsERT
 
         ''' <summary>The product card; when editable, Zapisz writes the fields back and saves the product.</summary>
         Friend Sub KartaTowaru(tw As Towar, tylkoDoOdczytu As Boolean)
+            Dim okno = OknoInnegoWatku()
+            If okno IsNot Nothing Then
+                okno.Invoke(New MethodInvoker(Sub() KartaTowaru(tw, tylkoDoOdczytu)))
+                Return
+            End If
             Dim pola = {(CObj(tw), "Symbol", "Symbol"), (tw, "Nazwa", "Nazwa"), (tw.Miary, "Podstawowa", "Jednostka miary"),
                         (tw.KodyKreskowe, "Podstawowy", "Kod kreskowy"), (tw, "CenaKartotekowa", "Cena kartotekowa"),
                         (tw, "SymbolUDostawcy", "Symbol u dostawcy"), (tw, "Opis", "Opis")}.ToList
@@ -64,6 +72,11 @@ Namespace InsERT
                 f.ShowDialog()
             End Using
         End Sub
+
+        ''' <summary>An open window of the program made on another thread than the caller's, if any.</summary>
+        Private Function OknoInnegoWatku() As Form
+            Return Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(o) o.InvokeRequired)
+        End Function
 
     End Module
 
