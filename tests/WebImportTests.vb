@@ -74,7 +74,7 @@ Public Class WebImportTests
         End Try
     End Sub
 
-    ''' <summary>Clicks a button of the main window; bt_max, which the designer hides (Form1.9.vb) and nothing
+    ''' <summary>Clicks a button of the main window; bt_max, which the designer hides (Form1.MXSolutionWeb.vb) and nothing
     ''' shows, is shown for the click.</summary>
     Private Shared Sub Kliknij(b As Button)
         Dim widoczny = b.Visible
