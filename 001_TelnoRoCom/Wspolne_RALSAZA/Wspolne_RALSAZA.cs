@@ -43,14 +43,14 @@ namespace TelnoRoCom
                 // komunikat błędu pobiera się do zmiennej bledOpis
                 bledOpis = blad_opis(opis_par, ex, mycon, db, bledKomunikat, false);
 
-                Interaction.MsgBox(bledOpis, MsgBoxStyle.Critical, "Dystrybutor GT".Replace("_", " ").Trim());
+                Interaction.MsgBox(bledOpis, MsgBoxStyle.Critical, "Dystrybutor GT");
             }
 
             return bledOpis;
         }
         public static void info(string opis_par)
         {
-            Interaction.MsgBox(opis_par, MsgBoxStyle.Information, "Dystrybutor GT".Replace("_", " ").Trim());
+            Interaction.MsgBox(opis_par, MsgBoxStyle.Information, "Dystrybutor GT");
         }
         public static void ZamknijSQL(SqlConnection mySqlConn)
         {

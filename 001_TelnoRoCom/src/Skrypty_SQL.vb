@@ -55,11 +55,11 @@ Public Class Skrypty_SQL
             Pfilename = nazwa_pliku
             deszyfruj_szyfruj = New Deszyfruj_Szyfruj(nazwa_pliku, wersja_programu)
             tmpstr = deszyfruj_szyfruj.CzytajSekcjeDanych("DEKLARACJA_SKRYPTOW")
-            If deszyfruj_szyfruj.BladNr = 0 Then
+            If deszyfruj_szyfruj.BladNr = ERR_nr.NO_ERR Then
                 'deklaracja skryptow
                 OK_wlasne_skrypty = Init_Deklaracja_Skryptow(tmpstr)
                 tmpstr = deszyfruj_szyfruj.CzytajSekcjeDanych("DEKLARACJA_SKRYPTOW_POZYCJA")
-                If deszyfruj_szyfruj.BladNr = 0 Then
+                If deszyfruj_szyfruj.BladNr = ERR_nr.NO_ERR Then
                     'deklaracja skryptow - POZYCJA
                     OK_wlasne_skrypty_poz = Init_Deklaracja_Skryptow_Pozycje(tmpstr)
                 End If
@@ -168,7 +168,7 @@ Public Class Skrypty_SQL
         Dim wynik() As String = New String() {}
         If Pinitialized Then
             deszyfruj_szyfruj = New Deszyfruj_Szyfruj(Pfilename, Pwersja_programu)
-            If deszyfruj_szyfruj.BladNr = 0 Then
+            If deszyfruj_szyfruj.BladNr = ERR_nr.NO_ERR Then
                 wynik = deszyfruj_szyfruj.CzytajSkryptSQL(skrypt_nazwa)
             End If
         End If
