@@ -271,7 +271,7 @@ Public Class dobierz_towar
     End If
   End Sub
 
-  Private Sub sb_temp_CheckedChanged(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles sb_temp.KeyDown
+  Private Sub sb_temp_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles sb_temp.KeyDown
     Dim c_nazwa As String = sb_nazwa.Text
     Dim c_symbol As String = sb_symbol.Text
     Dim c_cena As String = sb_cena.Text

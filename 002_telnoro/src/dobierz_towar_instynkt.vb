@@ -152,10 +152,10 @@ Public Class dobierz_towar_instynkt
     End Function
 
     ''' <summary>
-    ''' Runs when the box loses focus, whatever its name says. It resets zostan and drops the
+    ''' Runs when the box loses focus. It resets zostan and drops the
     ''' suggestion list, so a stale list is never shown again when focus comes back.
     ''' </summary>
-    Private Sub sb_symbol_enter(sender As Object, e As EventArgs) Handles sb_symbol.Leave
+    Private Sub sb_symbol_leave(sender As Object, e As EventArgs) Handles sb_symbol.Leave
         zostan = False
         sb_symbol_ins.Visible = False
         sb_symbol_ins.Items.Clear()
@@ -166,7 +166,7 @@ Public Class dobierz_towar_instynkt
     ''' Runs when the box gains focus. zostan is set only after a successful Enter lookup (see the
     ''' key handler), and while it is set focus is held in the box.
     ''' </summary>
-    Private Sub sb_symbol_leave(sender As Object, e As EventArgs) Handles sb_symbol.Enter
+    Private Sub sb_symbol_enter(sender As Object, e As EventArgs) Handles sb_symbol.Enter
         If zostan Then
             sb_symbol.Focus()
             Exit Sub
@@ -441,7 +441,7 @@ Public Class dobierz_towar_instynkt
     ''' <summary>
     ''' Enter on the checkbox uses the same two-step confirm as Enter in the symbol box.
     ''' </summary>
-    Private Sub sb_temp_CheckedChanged(sender As Object, e As KeyEventArgs) Handles sb_temp.KeyDown
+    Private Sub sb_temp_KeyDown(sender As Object, e As KeyEventArgs) Handles sb_temp.KeyDown
         Dim st_nazwa As String = sb_nazwa.Text
         Dim st_symbol As String = sb_symbol.Text
         Dim st_cena As String = sb_cena.Text

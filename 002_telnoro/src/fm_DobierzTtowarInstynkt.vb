@@ -168,7 +168,7 @@ Public Class fm_DobierzTtowarInstynkt
     ''' <summary>
     ''' Runs on Leave. It resets zostan and drops the suggestions.
     ''' </summary>
-    Private Sub sb_symbol_enter(sender As Object, e As EventArgs) Handles sb_symbol.Leave
+    Private Sub sb_symbol_leave(sender As Object, e As EventArgs) Handles sb_symbol.Leave
         zostan = False
         sb_symbol_ins.Visible = False
         sb_symbol_ins.Items.Clear()
@@ -178,7 +178,7 @@ Public Class fm_DobierzTtowarInstynkt
     ''' Runs on Enter. While zostan is set, focus is held in the box and the suggestions are
     ''' kept.
     ''' </summary>
-    Private Sub sb_symbol_leave(sender As Object, e As EventArgs) Handles sb_symbol.Enter
+    Private Sub sb_symbol_enter(sender As Object, e As EventArgs) Handles sb_symbol.Enter
         If zostan Then sb_symbol.Focus() : Exit Sub
         sb_symbol_ins.Visible = False
         dti.Clear()
@@ -407,7 +407,7 @@ Public Class fm_DobierzTtowarInstynkt
     ''' Runs on KeyDown of sb_temp. Enter confirms only when the lookup leaves the fields
     ''' unchanged.
     ''' </summary>
-    Private Sub sb_temp_CheckedChanged(sender As Object, e As KeyEventArgs) Handles sb_temp.KeyDown
+    Private Sub sb_temp_KeyDown(sender As Object, e As KeyEventArgs) Handles sb_temp.KeyDown
         Dim nazwa As String = sb_nazwa.Text, symbol As String = sb_symbol.Text, cena As String = sb_cena.Text
         If e.KeyData = Keys.Enter Then
             If wpisz_dane_towaru(sb_symbol.Text) Then

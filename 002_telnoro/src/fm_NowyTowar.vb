@@ -53,7 +53,7 @@ Public Class fm_NowyTowar
         End If
     End Sub
 
-    Private Sub tx_zakup_TextChanged(sender As System.Object, e As System.EventArgs) Handles tx_zakup.Leave
+    Private Sub tx_zakup_Leave(sender As System.Object, e As System.EventArgs) Handles tx_zakup.Leave
         If tx_zakup.Text.Trim.Length > 0 Then
             Try
                 ' Spaces are stripped before parsing because this format inserts them. Any text

@@ -18,7 +18,7 @@ Public Class fm_PoprawPowiazania
     Private curseek As String = ""
 
 
-    Private Sub tx_F8_Click(sender As Object, e As EventArgs) Handles bt_F8_Czysc.Click
+    Private Sub bt_F8_Czysc_Click(sender As Object, e As EventArgs) Handles bt_F8_Czysc.Click
         tx_F8.Text = ""
     End Sub
 
@@ -31,7 +31,7 @@ Public Class fm_PoprawPowiazania
     End Sub
 
 
-    Private Sub fm_WyborAkcji_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub fm_PoprawPowiazania_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F8 Then
             If PanelF8.Visible Then
                 bt_F8_Zamknij_Click(Nothing, Nothing)
@@ -69,7 +69,7 @@ Public Class fm_PoprawPowiazania
     End Function
 
 
-    Private Sub tx_F8_TextChanged(sender As Object, e As KeyEventArgs) Handles tx_F8.KeyDown
+    Private Sub tx_F8_KeyDown(sender As Object, e As KeyEventArgs) Handles tx_F8.KeyDown
         If e.KeyCode = Keys.Return Then
             ' Stops the key from reaching the TextBox after it has been handled here.
             e.SuppressKeyPress = True
@@ -357,7 +357,7 @@ Public Class fm_PoprawPowiazania
         Return ret
     End Function
 
-    Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lk_Odswiez.LinkClicked
+    Private Sub lk_Odswiez_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lk_Odswiez.LinkClicked
         refersh()
     End Sub
 

@@ -457,7 +457,7 @@ Public Class fm_konfiguracja
 
     End Sub
     
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles bt_max.Click
+    Private Sub bt_max_Click(sender As Object, e As EventArgs) Handles bt_max.Click
         If Form1.oSGT Is Nothing Then
             Form1.blad("Wybór kontrahenta możliwy dopiero po zalogowaniu się do Subiekta GT", Nothing)
             Exit Sub

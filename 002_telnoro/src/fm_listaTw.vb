@@ -14,7 +14,7 @@ Public Class fm_ListaTw
     ''' </summary>
     Private Shared LTwParCoWyswietlic As Integer = -1
 
-    Private Sub fm_WyborPozycjiDodanie_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub fm_ListaTw_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F8 Then
             If PanelF8.Visible Then bt_F8_Zamknij_Click(Nothing, Nothing) Else PanelF8.Visible = True : tx_F8.Focus() : tx_F8.SelectAll()
         End If
@@ -33,7 +33,7 @@ Public Class fm_ListaTw
         End If
     End Sub
 
-    Private Sub tx_F8_Click(sender As Object, e As System.EventArgs) Handles bt_F8_Czysc.Click
+    Private Sub bt_F8_Czysc_Click(sender As Object, e As System.EventArgs) Handles bt_F8_Czysc.Click
         tx_F8.Text = ""
         ' Clearing the text filter keeps the in-stock filter if it is checked.
         Form1.bd.Filter = If(ch_NiezeroweStany.Checked, "st_stan>0", "")
@@ -48,7 +48,7 @@ Public Class fm_ListaTw
     End Sub
 
 
-    Private Sub tx_F8_TextChanged(sender As Object, e As KeyEventArgs) Handles tx_F8.KeyDown
+    Private Sub tx_F8_KeyDown(sender As Object, e As KeyEventArgs) Handles tx_F8.KeyDown
         If e.KeyCode = Keys.Enter Then
             e.SuppressKeyPress = True
             bt_F8_OK_Click(Nothing, Nothing)

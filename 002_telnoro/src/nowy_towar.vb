@@ -59,7 +59,7 @@ Public Class nowy_towar
     ''' is why spaces are stripped before parsing. Unparseable text resets to 0,00, and empty text
     ''' is left alone.
     ''' </summary>
-    Private Sub tx_zakup_TextChanged(sender As Object, e As System.EventArgs) Handles tx_zakup.Leave
+    Private Sub tx_zakup_Leave(sender As Object, e As System.EventArgs) Handles tx_zakup.Leave
         If tx_zakup.Text.Trim.Length > 0 Then
             Try
                 tx_zakup.Text = CDbl(tx_zakup.Text.Trim.Replace(" ", "")).ToString("### ### ### ##0.00")
