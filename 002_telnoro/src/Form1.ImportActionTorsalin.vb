@@ -492,7 +492,7 @@ exit_import_torsalin:
     Private Function import_torsalin_xls(ByVal plik As String) As Boolean
 
         Dim i As Integer
-        Dim nr_fa, nowa_fa, pl_data As String
+        Dim nr_fa, data_fa, pl_data As String
         Dim dt_fa, dt_pla As Date
         Dim dr_imp_row As DataRow
         Dim czy_xls As Boolean
@@ -515,7 +515,7 @@ exit_import_torsalin:
         l_start = 0
         nr_fa = ""
         pl_data = ""
-        nowa_fa = ""
+        data_fa = ""
 
         DtImport.Clear()
         ds_wstaw.Clear()
@@ -575,7 +575,7 @@ exit_import_torsalin:
                 End If
 
                 If Microsoft.VisualBasic.Left((komorka), 13) = "Data faktury:" Then
-                    nowa_fa = komorka.Substring(14)
+                    data_fa = komorka.Substring(14)
                 End If
 
                 If Microsoft.VisualBasic.Left((komorka), 17) = "Termin płatności:" Then
@@ -620,7 +620,7 @@ exit_import_torsalin:
         ' A column index of 0 counts as not found, so each of the five header labels must sit in a
         ' column other than the first. The invoice labels must appear at or above the header row,
         ' because scanning stops after that row.
-        If nr_fa = "" Or nowa_fa = "" Or pl_data = "" Or l_start = 0 Or tEAN = 0 Or tTOWAR = 0 Or tILOSC = 0 Or tCENA_NETTO = 0 Or tVAT = 0 Then
+        If nr_fa = "" Or data_fa = "" Or pl_data = "" Or l_start = 0 Or tEAN = 0 Or tTOWAR = 0 Or tILOSC = 0 Or tCENA_NETTO = 0 Or tVAT = 0 Then
             blad("Plik Excel posiada nieprawidłową strukturę !!", Nothing)
             Return False
         End If
@@ -630,7 +630,7 @@ exit_import_torsalin:
         Try
             ' An unconvertible date string falls back to 1990-01-01, the same date the CSV imports
             ' store as DT_PLA.
-            dt_fa = nowa_fa
+            dt_fa = data_fa
         Catch ex As Exception
             dt_fa = CDate("1990-01-01")
         End Try

@@ -19,7 +19,7 @@ Partial Public Class Form1
         DtImport.Clear()
 
         ' Set before Try so the error message can name the invoice even when reading fails early.
-        Dim nr_fa, nr_zamow_klienta As String : nr_fa = "" : nr_zamow_klienta = ""
+        Dim nr_fa, dt_msc As String : nr_fa = "" : dt_msc = ""
         Dim dt_ksi As String
         Dim InvoiceCurrencyCode As String
 
@@ -38,8 +38,8 @@ Partial Public Class Form1
             ' DocumentReference nodes. The two may come from different nodes.
             For Each INode As XmlNode In Header.SelectNodes("DocumentReference")
                 If String.IsNullOrEmpty(nr_fa) Then nr_fa = FindDataXmlNodeAtrr(INode, "DocumentNumber", "type", "Invoice")
-                If String.IsNullOrEmpty(nr_zamow_klienta) Then nr_zamow_klienta = FindDataXmlNodeAtrr(INode, "DateStamp", "type", "Invoice")
-                If Not String.IsNullOrEmpty(nr_fa) AndAlso Not String.IsNullOrEmpty(nr_zamow_klienta) Then Exit For
+                If String.IsNullOrEmpty(dt_msc) Then dt_msc = FindDataXmlNodeAtrr(INode, "DateStamp", "type", "Invoice")
+                If Not String.IsNullOrEmpty(nr_fa) AndAlso Not String.IsNullOrEmpty(dt_msc) Then Exit For
             Next
 
             dt_ksi = FindDataXmlNodeAtrr(Header, "DateStamp", "type", "Due")
@@ -67,7 +67,7 @@ Partial Public Class Form1
                 wartbrutto = 0
             End If
 
-            dtfa = Str2Date(nr_zamow_klienta, Str2DateEnum.yyyymmdd)
+            dtfa = Str2Date(dt_msc, Str2DateEnum.yyyymmdd)
             dt_plat = Str2Date(dt_ksi, Str2DateEnum.yyyymmdd)
 
             ' Rows are written only for an invoice dated after 1 January 2020, due on or after
@@ -335,7 +335,7 @@ Partial Public Class Form1
         Dim dtfa, dt_plat As Date
         Dim i As Integer
 
-        Dim KodTwr, sEAN, NazwaTwr, LPOZ_EDI As String
+        Dim KodTwr, sKod, NazwaTwr, LPOZ_EDI As String
         Dim ilosc_X As String
         Dim CenaNet2, dVat, dStawka, ilosc As Decimal
         Dim iGW As Integer
@@ -387,7 +387,7 @@ Partial Public Class Form1
 
                         ' The code goes to TWKOD, or the name when the code is empty, cut to 50
                         ' characters rather than 20. This format writes no TWEAN.
-                        sEAN = Strings.Left(If(String.IsNullOrEmpty(KodTwr), NazwaTwr, KodTwr), 50)
+                        sKod = Strings.Left(If(String.IsNullOrEmpty(KodTwr), NazwaTwr, KodTwr), 50)
 
                         ' dVat holds the line VAT amount here and is used only for the rate
                         ' fallback below.
@@ -422,7 +422,7 @@ Partial Public Class Form1
                         MyRow = DtImport.NewRow()
                         MyRow("NR_FA") = nr_fa
                         MyRow("DT_FA") = dtfa
-                        MyRow("TWKOD") = sEAN
+                        MyRow("TWKOD") = sKod
                         MyRow("TWNAZWA") = NazwaTwr
                         MyRow("TWCENA") = CenaNet2
                         MyRow("TWSTVAT") = dStawka

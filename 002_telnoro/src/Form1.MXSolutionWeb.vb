@@ -54,15 +54,15 @@ Partial Public Class Form1
             ' The window is the last 30 days up to today, sent as yyyy-MM-dd in both the to and
             ' from parameters.
             txt = txt + "?to=" + DateTime.Now.ToString("yyyy-MM-dd") + "&from=" + DateTime.Now.AddDays(-30).ToString("yyyy-MM-dd")
-            Dim namepageoex As String = webClient.DownloadString(txt)
+            Dim odpowiedz As String = webClient.DownloadString(txt)
             ' An error reply containing the literal {"code":} is caught here, before LoadXml, so
             ' the user sees the service's own text rather than an XML parse error.
-            If namepageoex.Contains("{" + Chr(34) + "code" + Chr(34) + ":}") Then
-                Me.blad("Bład pobrania listy faktury." + Environment.NewLine + "Opis błędu: " + namepageoex)
+            If odpowiedz.Contains("{" + Chr(34) + "code" + Chr(34) + ":}") Then
+                Me.blad("Bład pobrania listy faktury." + Environment.NewLine + "Opis błędu: " + odpowiedz)
                 Me.info_stop()
                 Exit Sub
             End If
-            xml_doc.LoadXml(namepageoex)
+            xml_doc.LoadXml(odpowiedz)
             ' The table is cleared only after the list has downloaded and parsed, so a failed
             ' fetch leaves the previous rows in place.
             Me.DtFs_web.Clear()
@@ -186,15 +186,15 @@ lblInvCont:
                 Try
                     Dim webClient As New WebClient
                     ' The same base address serves the XML here and the PDF under /pdf.
-                    Dim namepageoex As String = webClient.DownloadString(Me.MAX_Faktura + "?number=" + rowti.Item("fa_NrOryg").ToString)
-                    If namepageoex.Contains("{" + Chr(34) + "code" + Chr(34) + ":}") Then
-                        Me.blad("Bład pobrania faktury: " + rowti.Item("fa_NrOryg").ToString + Environment.NewLine + "Opis błędu: " + namepageoex)
+                    Dim odpowiedz As String = webClient.DownloadString(Me.MAX_Faktura + "?number=" + rowti.Item("fa_NrOryg").ToString)
+                    If odpowiedz.Contains("{" + Chr(34) + "code" + Chr(34) + ":}") Then
+                        Me.blad("Bład pobrania faktury: " + rowti.Item("fa_NrOryg").ToString + Environment.NewLine + "Opis błędu: " + odpowiedz)
                         Me.info_stop()
                         ' Leaving here skips the remaining selected invoices, but those already
                         ' imported in this loop stay imported.
                         Exit Sub
                     End If
-                    xml_doc_fs.LoadXml(namepageoex)
+                    xml_doc_fs.LoadXml(odpowiedz)
                     webClient.Dispose()
                 Catch ex As Exception
                     Me.blad("Błąd ładowania danych XML faktury", ex)

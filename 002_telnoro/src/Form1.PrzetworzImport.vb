@@ -26,7 +26,7 @@ Partial Public Class Form1
         Dim wvat As Decimal
         Dim wbrutto As Decimal
         Dim stvat As Decimal
-        Dim limit As Decimal
+        Dim ilosc As Decimal
         Dim dok_dodany As Boolean = False
         Dim idNowegoDokumentu As Integer
         Dim IlePozycjiNaFakturze As Integer
@@ -170,8 +170,8 @@ Partial Public Class Form1
             ' 23% gives 2.3115, which becomes 2.31; gross is then 12.36.
             cvat = Math.Round(Cnet * stvat / 100, 2, MidpointRounding.AwayFromZero)
             cbrutto = Cnet + cvat
-            limit = rowNaFakturze.Item("TWILOSC")
-            wnet = Cnet * limit
+            ilosc = rowNaFakturze.Item("TWILOSC")
+            wnet = Cnet * ilosc
             ' Line VAT is rounded from the unrounded line net, not built from the rounded unit
             ' VAT, so ob_WVAT can differ from ob_CVAT times quantity. For example, net 0.15,
             ' quantity 3 and 23%: unit VAT 0.0345 rounds to 0.03, but line VAT is 0.1035, which
@@ -185,7 +185,7 @@ Partial Public Class Form1
             RowPoz.Item("ob_twkod") = rowNaFakturze.Item("TWKOD")
             RowPoz.Item("ob_twnazwa") = rowNaFakturze.Item("TWNAZWA")
 
-            RowPoz.Item("ob_il") = limit
+            RowPoz.Item("ob_il") = ilosc
             RowPoz.Item("ob_stvat") = stvat
 
             RowPoz.Item("ob_CNetto") = Cnet   ' c0
@@ -268,32 +268,32 @@ Partial Public Class Form1
     Private Function FormaPlatn(ByVal id As Integer) As String
         Dim DV1 As New DataView(DtPlatn)
         Dim poz As Integer
-        Dim can_id As String = ""
+        Dim nazwa As String = ""
         ' Id 0 maps to cash without a lookup. An id not in DtPlatn gives an empty string.
         If id = 0 Then
-            can_id = "gotówka"
+            nazwa = "gotówka"
         Else
             DV1.Sort = "fp_id"
             poz = DV1.Find(id)
-            If poz >= 0 Then can_id = DV1(poz).Item("fp_nazwa")
+            If poz >= 0 Then nazwa = DV1(poz).Item("fp_nazwa")
         End If
-        FormaPlatn = can_id
+        FormaPlatn = nazwa
     End Function
 
     Private Function FormaPlatnDT(ByVal id As Integer, ByVal dt As Date) As Date
         Dim DV1 As New DataView(DtPlatn)
         Dim poz As Integer
-        Dim can_id As Date = Date.Now
+        Dim termin As Date = Date.Now
         ' Id 0 keeps the invoice date. A found form adds fp_termin days, so 14 gives the invoice
         ' date plus 14 days. An unknown id leaves today's date.
         If id = 0 Then
-            can_id = dt
+            termin = dt
         Else
             DV1.Sort = "fp_id"
             poz = DV1.Find(id)
-            If poz >= 0 Then can_id = dt.AddDays(DV1(poz).Item("fp_termin"))
+            If poz >= 0 Then termin = dt.AddDays(DV1(poz).Item("fp_termin"))
         End If
-        FormaPlatnDT = can_id
+        FormaPlatnDT = termin
     End Function
     Private Sub bt_epp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_epp.Click
         If dane.Rows.Count = 0 Then
@@ -358,16 +358,16 @@ Partial Public Class Form1
     Public Function DodajNowyTowar(ByVal f2 As Boolean, Optional ByVal sNazwaZewn As String = "", Optional ByVal sCenaZewn As String = "", Optional ByVal gw As String = "24", Optional ByVal sSymZewn As String = "", Optional ByVal GTU As Integer = -1, Optional ByVal MPP As CheckState = CheckState.Indeterminate, Optional ByVal sEAN As String = "") As String
         Dim DodajNowy As New fm_NowyTowar
         Dim nt_otwr As New DataTable
-        Dim nt_jpkVat As Boolean = False
+        Dim nt_MPP As Boolean = False
         Dim nt_GTU As Integer = 0
         'odczytanie domyślnej grupy jpk vat na towarze oraz mechanizm podzielonej płatności
         If sql_Select(Myconn.SqlConn, True, nt_otwr, "SELECT TOP 1 twp_MechanizmPodzielonejPlatnosci, twp_GrupaJpkVat FROM [dbo].[tw_Parametr]", "Błąd odczytu parametrów towarów", Nothing, 1500, Nothing) AndAlso nt_otwr.Rows.Count > 0 Then
-            nt_jpkVat = nt_otwr.Rows(0).Item("twp_MechanizmPodzielonejPlatnosci")
+            nt_MPP = nt_otwr.Rows(0).Item("twp_MechanizmPodzielonejPlatnosci")
             nt_GTU = nt_otwr.Rows(0).Item("twp_GrupaJpkVat")
         End If
         ' Indeterminate means the tw_Parametr default is used. Checked or Unchecked overrides it.
         ' The same applies to a negative GTU.
-        DodajNowy.ch_mpp.Checked = If(MPP = CheckState.Indeterminate, nt_jpkVat, MPP = CheckState.Checked)
+        DodajNowy.ch_mpp.Checked = If(MPP = CheckState.Indeterminate, nt_MPP, MPP = CheckState.Checked)
         DodajNowy.cmb_jpk_gtu.SelectedIndex = If(GTU < 0, nt_GTU, GTU)
 
         If f2 Then DodajNowy.f2_ok = True Else DodajNowy.f2_ok = False

@@ -196,27 +196,27 @@ Public Class fm_DobierzTtowarInstynkt
         ' confirms.
         Dim nazwa As String = sb_nazwa.Text, symbol As String = sb_symbol.Text, cena As String = sb_cena.Text
         If e.KeyData = Keys.Enter Then
-            Dim t4 As String
+            Dim newsymbol As String
             If sb_symbol_ins.Visible Then
                 ' Takes the highlighted suggestion by its list index, which relies on the list
                 ' and dti staying aligned.
-                t4 = dti.Rows(sb_symbol_ins.SelectedIndex)("tw_symbol").ToString.Trim
+                newsymbol = dti.Rows(sb_symbol_ins.SelectedIndex)("tw_symbol").ToString.Trim
             Else
-                t4 = sb_symbol.Text.Trim
+                newsymbol = sb_symbol.Text.Trim
             End If
-            If wpisz_dane_towaru(t4) Then
-                sb_symbol.Text = t4
+            If wpisz_dane_towaru(newsymbol) Then
+                sb_symbol.Text = newsymbol
                 sb_symbol_ins.Visible = False
                 sb_symbol_ins.Items.Clear()
                 dti.Clear()
-                If nazwa = sb_nazwa.Text And symbol = t4 And cena.Trim().Replace(" ", "") = sb_cena.Text Then
+                If nazwa = sb_nazwa.Text And symbol = newsymbol And cena.Trim().Replace(" ", "") = sb_cena.Text Then
                     If zapisz_powiazanie() Then Close()
                 End If
                 sb_symbol.Focus()
                 ' Makes the Enter handler on sb_symbol keep focus in the box.
                 zostan = True
             Else
-                Wspolne_RALSAZA.TipShowUni(sb_symbol, "Nie ma towaru o takim kodzie" & vbCrLf & t4, True, 1.5D)
+                Wspolne_RALSAZA.TipShowUni(sb_symbol, "Nie ma towaru o takim kodzie" & vbCrLf & newsymbol, True, 1.5D)
 
             End If
         End If
