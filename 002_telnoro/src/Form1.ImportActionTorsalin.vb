@@ -268,7 +268,7 @@ Partial Public Class Form1
                 If inQuotes Then
                     ' The closing quote and the comma after it are consumed together, so the next
                     ' pass starts a new field.
-                    If currentChar = Chr(34) AndAlso (CStr(nextChar) = "," Or nextChar = Chr(252)) Then
+                    If currentChar = Chr(34) AndAlso (nextChar = "," Or nextChar = Chr(252)) Then
                         addChar = True
                         inQuotes = False
                         currentPos += 1

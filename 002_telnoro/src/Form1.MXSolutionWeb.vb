@@ -88,8 +88,6 @@ Partial Public Class Form1
         Dim Fs_XML_doc As String = ""
         xml_nodes_list = objXmlNode.SelectNodes("invoice")
         For i_file As Integer = 0 To xml_nodes_list.Count - 1
-            Dim FS_idx As Integer
-            FS_idx = i_file
             objXmlNode_inv = xml_nodes_list(i_file)
             ' Each attribute is read only while the previous reads succeeded.
             filtrowane = Wspolne_RALSAZA.FindDataXmlAttributeType(objXmlNode_inv, "documentDate", FS_data_wyst, Wspolne_RALSAZA.Str2DateEnum.yyyymmdd)
@@ -100,7 +98,7 @@ Partial Public Class Form1
             If Not filtrowane Then GoTo lblInvCont
             dr = Me.DtFs_web.NewRow
             ' fa_id is the invoice's position in the service's list.
-            dr.Item("fa_id") = FS_idx
+            dr.Item("fa_id") = i_file
             ' Rows start unselected; the user ticks fa_wybr in the dialog.
             dr.Item("fa_wybr") = 0
             dr.Item("fa_DataWyst") = FS_data_wyst

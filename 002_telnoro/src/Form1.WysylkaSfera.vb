@@ -381,18 +381,14 @@ Partial Public Class Form1
     ''' Trims the text and doubles embedded quotes for a quoted field, so ab"c becomes ab""c.
     ''' </summary>
     Private Function nzConv(ByVal nw As String) As String
-        Dim res As String
-        res = nw.Trim.Replace("""", """""")
-        Return res
+        Return nw.Trim.Replace("""", """""")
     End Function
 
     ''' <summary>
     ''' Trims the text and doubles apostrophes for an SQL string literal, so a'b becomes a''b.
     ''' </summary>
     Public Function sqlConv(ByVal nw As String) As String
-        Dim res As String
-        res = nw.Trim.Replace("'", "''")
-        Return res
+        Return nw.Trim.Replace("'", "''")
     End Function
 
 
@@ -400,9 +396,7 @@ Partial Public Class Form1
     ''' Produces yyyyMMdd followed by six zeros as the time part.
     ''' </summary>
     Private Function dateconv(ByVal p_in As Date) As String
-        Dim tmp_s As String
-        tmp_s = p_in.Year.ToString("0000").Trim & p_in.Month.ToString("00").Trim & p_in.Day.ToString("00").Trim & "000000"
-        Return tmp_s
+        Return p_in.Year.ToString("0000").Trim & p_in.Month.ToString("00").Trim & p_in.Day.ToString("00").Trim & "000000"
     End Function
 
     ''' <summary>
@@ -410,9 +404,7 @@ Partial Public Class Form1
     ''' 12.5 with "0.0000" under a comma culture gives "12,5000" and then "12.5000".
     ''' </summary>
     Private Function NFormat(licz As Object, ass As String) As String
-        Dim wyn_d As String
-        wyn_d = Format(licz, ass).Replace(",", ".")
-        Return wyn_d
+        Return Format(licz, ass).Replace(",", ".")
     End Function
 
     Private Sub mnu_oprg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_oprg.Click

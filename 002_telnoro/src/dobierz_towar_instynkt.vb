@@ -346,7 +346,7 @@ Public Class dobierz_towar_instynkt
                     Else
                         ' Backspace with no selection: drop the last character of the trimmed
                         ' text, e.g. "AB1" gives "AB".
-                        twkod = Microsoft.VisualBasic.Left(sb_symbol.Text.Trim, sb_symbol.Text.Trim.Trim.Length - 1)
+                        twkod = Microsoft.VisualBasic.Left(sb_symbol.Text.Trim, sb_symbol.Text.Trim.Length - 1)
                     End If
                 Else
                     twkod = ""

@@ -59,10 +59,7 @@ Public Class fm_DobierzTtowarInstynkt
                 Dim ext As Double = 0.0
                 Try
                     If IsNumeric(tx_CenaTwZw.Text.Trim) Then
-                        Dim ce As String = tx_CenaTwZw.Text.Trim
-                        Dim cext As Decimal = ext
-                        Decimal.TryParse(ce, cext)
-                        ext = System.Convert.ToDouble(cext)
+                        Decimal.TryParse(tx_CenaTwZw.Text.Trim, ext)
                     End If
 
                 Catch ex As Exception
@@ -318,7 +315,7 @@ Public Class fm_DobierzTtowarInstynkt
                     If sb_symbol.SelectedText.Length > 0 Then
                         s1 = sb_symbol.Text.Remove(sb_symbol.SelectionStart, sb_symbol.SelectionLength)
                     Else
-                        s1 = Strings.Left(sb_symbol.Text.Trim, sb_symbol.Text.Trim.Trim.Length - 1)
+                        s1 = Strings.Left(sb_symbol.Text.Trim, sb_symbol.Text.Trim.Length - 1)
                     End If
                 Else
                     s1 = ""

@@ -37,8 +37,7 @@ Public Class fm_NowyTowar
         If e.KeyData = Keys.F2 Then
             ' F2 opens the item picker. When it returns a non-empty result, the fields are copied
             ' from the row current in Form1.bd.
-            Dim t1 As String = Form1.wybierz_towar_f2(False, tx_NazwaZw.Text.Trim, "", "", tx_gw_init.Text.Trim, tx_EanZw.Text.Trim)
-            If t1.Trim.Length > 0 Then
+            If Form1.wybierz_towar_f2(False, tx_NazwaZw.Text.Trim, "", "", tx_gw_init.Text.Trim, tx_EanZw.Text.Trim).Trim.Length > 0 Then
                 Dim aa As Integer = fm_ListaTw.iRow
                 Dim dRowv As DataRowView = Form1.bd.Current
                 tx_symbol.Text = dRowv("tw_symbol")
