@@ -2,7 +2,7 @@ Option Strict On
 Option Explicit On
 
 
-Namespace dorrotor
+Namespace DorroTor
     
     ''' <summary>
     ''' ConfigurationName must equal the contract attribute of the client endpoint in the
