@@ -31,7 +31,7 @@ Partial Public Class Form1
 
         ' A value of -1 is also below 6400, so a version text that cannot be read ends the program
         ' as well. End stops the process at once, which is why ZamknijSQL must run first.
-        If WersjaGT < 6400 Then
+        If WersjaGT < WersjaMin Then
             blad("Zbyt stara wersja Subiekta GT. Minimalna wymagana wersja to 1.64")
             ZamknijSQL()
             End
