@@ -5,7 +5,6 @@ Imports System.Drawing.Printing
 Imports System.IO
 Imports System.Text
 Imports System.Data.OleDb
-Imports Wspolne_RALSAZA
 
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form

@@ -1,7 +1,6 @@
 Imports System.Xml
 Imports System.Runtime.InteropServices
 Imports System.Globalization
-Imports telnoro.Wspolne_RALSAZA
 Imports InsERT
 
 Partial Public Class Form1

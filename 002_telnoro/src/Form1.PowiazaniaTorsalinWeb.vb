@@ -5,8 +5,6 @@ Imports InsERT
 Imports System.Data
 Imports System.Data.SqlClient
 Imports System.IO
-Imports Wspolne_RALSAZA
-Imports telnoro.UslugiSubiekt
 Imports telnoro.DorroTor
 
 Partial Public Class Form1

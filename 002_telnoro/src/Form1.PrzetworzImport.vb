@@ -1,4 +1,3 @@
-Imports telnoro.Wspolne_RALSAZA
 Imports System.Data.SqlClient
 Imports System.IO
 Imports System.Text

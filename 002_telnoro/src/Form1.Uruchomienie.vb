@@ -1,7 +1,5 @@
 Imports InsERT
 Imports System.ComponentModel
-Imports Wspolne_RALSAZA.Wspolne_RALSAZA
-Imports Wspolne_RALSAZA.Konfiguracja_RALSAZA
 
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form

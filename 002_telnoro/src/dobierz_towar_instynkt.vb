@@ -1,4 +1,3 @@
-Imports telnoro.Wspolne_RALSAZA
 Imports telnoro.Form1
 Public Class dobierz_towar_instynkt
     Private zostan As Boolean = False
